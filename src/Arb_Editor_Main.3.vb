@@ -201,7 +201,7 @@ Partial Public Class Arb_Editor_Main
         Exit Sub
 error1:
         MsgBox("オシロ関連エラーです｡" & vbLf & "装置状態を見直して下さい!", MsgBoxStyle.OkOnly, "確認")
-        Call Disp_StatusBar("オシロ関連エラー.", CStr(DSO.WaveLength), "ｵｼﾛ波形")
+        Call Disp_StatusBar("オシロ関連エラー.", CStr(DSO?.WaveLength), "ｵｼﾛ波形")
         On Error GoTo 0
     End Sub
 
@@ -729,7 +729,7 @@ fin:
         ToolStripStatusLabel3.Text = "モード:" & mes3
     End Sub
 
-    Private Sub UndoWave_Click(sender As Object, e As EventArgs) Handles UndoWave.Click
+    Private Sub UndoWave_Click(sender As Object, e As EventArgs) Handles UndoWave.Click, WInterpoUndo.Click
         ' Restores the copy saved by the latest mouse-down in the plot. A second undo reloads the
         ' same data, not an earlier edit.
         dwl.FileBinRead(ProgLoadPath & WAVE_BUFFER_FILE, Wavef, UBound(Wavef))

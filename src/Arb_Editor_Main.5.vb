@@ -462,6 +462,14 @@ Myerror:
         Disp_Edit_Wave(pscale, 0, DispPoints - 1)
     End Sub
 
+    Private Sub EditWaveRedisp_Click(sender As System.Object, e As System.EventArgs) Handles EditWaveRedisp.Click
+        Disp_Edit_Wave(pscale, 0, DispPoints - 1)
+    End Sub
+
+    Private Sub DLParam_PreviewKeyDown(sender As Object, e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles DLPoints.PreviewKeyDown, DLAmple.PreviewKeyDown, DLOffset.PreviewKeyDown, DLFreq.PreviewKeyDown
+        If e.KeyCode = Keys.Return Then Check_DL_Param()
+    End Sub
+
     Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
         dtNow = DateTime.Now()   ' 現在の日付と時刻を取得する
         ToolStripStatusLabel4.Text = dtNow.ToString()
@@ -592,4 +600,35 @@ Myerror:
 Myerror:
         Disp_StatusBar("波形データ読出しエラー.", a, "CSVファイル読出し")
     End Sub
+
+    ''' <summary>
+    ''' Reads column colno (1 is the first) of a comma or tab separated file into wave, after
+    ''' skipping skip lines; blank lines and lines with fewer columns are passed over. Returns the
+    ''' number of samples read, or -1 when the file can't be read.
+    ''' </summary>
+    Public Function CsvFileRead(ByVal filename As String, ByVal wave() As Single, ByVal skip As Integer, ByVal colno As Integer) As Integer
+        Dim buffer As String
+        Dim items_str(colno) As String
+        Dim n As Integer = 0
+        Dim filenum As Integer = 0
+        On Error GoTo Myerror
+        filenum = FreeFile()
+        FileOpen(filenum, filename, OpenMode.Input)
+        Do While Not EOF(filenum) And n <= UBound(wave)
+            buffer = LineInput(filenum)
+            If skip > 0 Then
+                skip -= 1
+            ElseIf Trim(buffer) <> "" And Get_Items(buffer, items_str) >= colno Then
+                wave(n) = Val(items_str(colno - 1))
+                n += 1
+            End If
+        Loop
+        FileClose(filenum)
+        Return n
+Myerror:
+        If filenum <> 0 Then
+            FileClose(filenum)
+        End If
+        Return -1
+    End Function
 End Class

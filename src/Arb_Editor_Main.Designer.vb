@@ -4,15 +4,15 @@ Partial Class Arb_Editor_Main
     Private timestamp(15000000) As Single
     Private dwl As DispWaveLib = New DispWaveLib()
     Private dwl2 As DispWaveLib = New DispWaveLib()
-    Private pengrid As Pen = New Pen(Color.White, 1.0F)
-    Private pench() As Pen = {New Pen(Color.Yellow, 1.0F), New Pen(Color.Magenta, 1.0F), New Pen(Color.Cyan, 1.0F), New Pen(Color.Green, 1.0F)}
+    Public pengrid As Pen = New Pen(Color.White, 1.0F)
+    Public pench() As Pen = {New Pen(Color.Yellow, 1.0F), New Pen(Color.Magenta, 1.0F), New Pen(Color.Cyan, 1.0F), New Pen(Color.Green, 1.0F)}
     Private penCursor() As Pen = {New Pen(Color.Fuchsia, 2.0F), New Pen(Color.FromArgb(128, 255, 128), 1.0F)}
     Private XpRange(1) As Integer
     Private YLabel(3) As System.Windows.Forms.Label
     Private XLabel(3) As System.Windows.Forms.Label
     Private ChName(3) As String
-    Private Wavef(16000000) As Single
-    Private pscale(1) As PointD
+    Public Wavef(16000000) As Single
+    Public pscale(1) As PointD
     Private FuncSetup(2) As Arb_Editor_Main.FunctionSetup
     Private rm As Ivi.Visa.Interop.ResourceManager = New Ivi.Visa.Interop.ResourceManager()
     Private MouseDownp(1) As Long

@@ -101,4 +101,14 @@ Partial Public Class Arb_Editor_Main
     Private lastcpx As Integer
 #End Region
 
+    ''' <summary>
+    ''' One wave selection's settings, as WaveSelDialog saves and restores them.
+    ''' </summary>
+    Public Structure FunctionSetup
+        Public range1, range2 As Integer
+        Public WaveType As String
+        Public cycles As Integer
+        Public ample, offset, phase, symmetryv, duty, startf, endf, timerate As Double
+    End Structure
+
 End Class

@@ -470,3 +470,30 @@ Public Structure PointD
     End Sub
 
 End Structure
+
+''' <summary>
+''' One channel's record: Wf in volts, Wi the raw counts.
+''' </summary>
+Public Structure DSOWaves
+    Public Wf() As Single
+    Public Wi() As Short
+    Public Wfs() As Single
+    Public Wis() As Short
+End Structure
+
+''' <summary>
+''' The oscilloscope's interface; -1 stands for none.
+''' </summary>
+Public Enum IO_INTERFACE
+    RS232C = 0
+    TCP = 1
+    USBVISA = 2
+End Enum
+
+''' <summary>
+''' DevSelCombo's entries: index 0 reads a 10-division record, index 1 a 12-division one.
+''' </summary>
+Public Enum REMOTESTREAMDAQ
+    DS2000MSO7000 = 0
+    MDO4000 = 1
+End Enum
