@@ -201,7 +201,7 @@ Partial Public Class Arb_Editor_Main
         Exit Sub
 error1:
         MsgBox("オシロ関連エラーです｡" & vbLf & "装置状態を見直して下さい!", MsgBoxStyle.OkOnly, "確認")
-        Call Disp_StatusBar("オシロ関連エラー.", CStr(DSO?.WaveLength), "ｵｼﾛ波形")
+        Call Disp_StatusBar("オシロ関連エラー.", DSO?.WaveLength.ToString(), "ｵｼﾛ波形")
         On Error GoTo 0
     End Sub
 
