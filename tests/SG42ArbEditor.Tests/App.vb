@@ -68,7 +68,7 @@ Public Class App
         Dim part = Function(name As String) GetType(FileDialog).GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dialog)
         Return Sub(f)
                    CType(part("fileNameComboBox"), ComboBox).Text = fileName
-                   CType(part("openSaveButton"), Button).PerformClick()
+                   f.BeginInvoke(New Action(AddressOf CType(part("openSaveButton"), Button).PerformClick))
                End Sub
     End Function
 
