@@ -24,8 +24,8 @@ Public Class App
         ui.IsBackground = True
         ui.Start()
         WaitFor(Function()
-                    Main = Application.OpenForms.OfType(Of Arb_Editor_Main)().FirstOrDefault(Function(f) f.IsHandleCreated AndAlso f.Visible)
-                    Return Main IsNot Nothing
+                    Main = Application.OpenForms.OfType(Of Arb_Editor_Main)().FirstOrDefault()
+                    Return Main IsNot Nothing AndAlso Main.ToolStripStatusLabel1.Text.StartsWith("波形選択/")
                 End Function, "the main window did not open")
         Main.Invoke(Sub() Application.DoEvents())
     End Sub
