@@ -124,6 +124,26 @@ Public Class App
         Loop
     End Sub
 
+    Public ReadOnly Property WaveFile As String
+        Get
+            Return Path.Combine(Dir, "wave.txt")
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Runs body with the instrument stand-in listening, its SG answering *OPT? with opt and
+    ''' writing the waves it receives to WaveFile.
+    ''' </summary>
+    Public Sub WithInstruments(opt As String, body As Action)
+        Dim standIn As New InstrumentStandIn.Instruments(opt, WaveFile)
+        standIn.Start()
+        Try
+            body()
+        Finally
+            standIn.Stop()
+        End Try
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Main.Invoke(Sub() Main.Close())
         ui.Join(30000)

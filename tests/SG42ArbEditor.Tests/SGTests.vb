@@ -19,9 +19,7 @@ Public Class SGTests
     <Fact>
     Public Sub ConnectionCheckReadsIdentityAndTicks16MOnlyForTheOption()
         Using app As New App()
-            Dim sg As New Instruments("0", Path.Combine(app.Dir, "w.txt"))
-            sg.Start()
-            Try
+            app.WithInstruments("0", Sub()
                 app.Run(Sub()
                             app.Main.MemoryopCheck.Checked = True
                             App.Raise(app.Main.ConnectToSG, "Click")
@@ -29,12 +27,8 @@ Public Class SGTests
                             Assert.False(app.Main.MemoryopCheck.Checked)
                             Assert.StartsWith("USB0::", app.Main.VisaResource.Text)
                         End Sub, App.Answer(DialogResult.Yes))
-            Finally
-                sg.Stop()
-            End Try
-            sg = New Instruments("OFFICAL", Path.Combine(app.Dir, "w.txt"))
-            sg.Start()
-            Try
+            End Sub)
+            app.WithInstruments("OFFICAL", Sub()
                 app.Run(Sub()
                             app.Main.SGIdnQuery.Text = ""
                             app.Main.TCPIpRadio.Checked = True
@@ -44,9 +38,7 @@ Public Class SGTests
                             Assert.True(app.Main.MemoryopCheck.Checked)
                             Assert.Equal(Arb_Editor_Main.XSCALEMAX16M, app.Main.MaxMemorySize)
                         End Sub, App.Answer(DialogResult.Yes))
-            Finally
-                sg.Stop()
-            End Try
+            End Sub)
         End Using
     End Sub
 
@@ -71,10 +63,7 @@ Public Class SGTests
     <Fact>
     Public Sub DownloadSendsOneBlockWithStoreAndOutput()
         Using app As New App()
-            Dim file As String = Path.Combine(app.Dir, "w.txt")
-            Dim sg As New Instruments("0", file)
-            sg.Start()
-            Try
+            app.WithInstruments("0", Sub()
                 app.Run(Sub()
                             SetRamp(app.Main, 8192)
                             app.Main.DLFreq.Text = "1000"
@@ -93,24 +82,19 @@ Public Class SGTests
                 Assert.True(Logged("SOUR1:DATA:DAC VOLATILE, [8192 points, codes 0..16383]"))
                 Assert.True(Logged("*SAV ARB3"))
                 Assert.True(Logged(":MMEM:STOR:DATA1 ""RAMPWAVE.RAF"""))
-                Dim codes() As String = IO.File.ReadAllLines(file)
+                Dim codes() As String = IO.File.ReadAllLines(app.WaveFile)
                 Assert.Equal(8192, codes.Length)
                 Assert.Equal("0", codes(0))
                 Assert.Equal(Code(4096, 8192), codes(4096))
                 Assert.Equal("16383", codes(8191))
-            Finally
-                sg.Stop()
-            End Try
+            End Sub)
         End Using
     End Sub
 
     <Fact>
     Public Sub DownloadSendsALongWaveInChunks()
         Using app As New App()
-            Dim file As String = Path.Combine(app.Dir, "w.txt")
-            Dim sg As New Instruments("0", file)
-            sg.Start()
-            Try
+            app.WithInstruments("0", Sub()
                 app.Run(Sub()
                             SetRamp(app.Main, 20000)
                             app.Main.SaveExtMem.Checked = False
@@ -122,14 +106,12 @@ Public Class SGTests
                 Assert.Equal(3, Regex.Matches(log.ToString(), "SOUR2:DATA:DAC16 VOLATILE,CON, \[5000 points").Count)
                 Assert.True(Logged("SOUR2:DATA:DAC16 VOLATILE,END, [5000 points"))
                 Assert.False(Logged("*SAV"))
-                Dim codes() As String = IO.File.ReadAllLines(file)
+                Dim codes() As String = IO.File.ReadAllLines(app.WaveFile)
                 Assert.Equal(20000, codes.Length)
                 Assert.Equal("0", codes(0))
                 Assert.Equal("16383", codes(19999))
                 Assert.Equal(Code(5000, 20000), codes(5000))
-            Finally
-                sg.Stop()
-            End Try
+            End Sub)
         End Using
     End Sub
 

@@ -13,18 +13,14 @@ Public Class ScopeTests
     <InlineData(1, 2, 8192, 1.25)>
     Public Sub TransferShowsTheChannelsRecord(device As Integer, channel As Integer, countsPerDiv As Integer, scale As Double)
         Using app As New App()
-            Dim scope As New Instruments("0", Path.Combine(app.Dir, "w.txt"))
-            scope.Start()
-            Try
+            app.WithInstruments("0", Sub()
                 app.Run(Sub()
                             app.Main.IPAddress.Text = "127.0.0.1"
                             app.Main.DevSelCombo.SelectedIndex = device
                             app.Main.AIChCombo.SelectedIndex = channel - 1
                             App.Raise(app.Main.DSDaqStart, "Click")
                         End Sub, App.Answer(DialogResult.OK))
-            Finally
-                scope.Stop()
-            End Try
+            End Sub)
             app.Run(Sub()
                         Dim n As Integer = Instruments.RecordLength
                         Dim peak As Double = 0
