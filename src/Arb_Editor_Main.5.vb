@@ -512,6 +512,30 @@ Myerror:
 
     End Sub
 
+    Private Sub AIChCombo_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles AIChCombo.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub ArbNoUpDown_ValueChanged(sender As System.Object, e As System.EventArgs) Handles ArbNoUpDown.ValueChanged
+
+    End Sub
+
+    Private Sub Label13_Click(sender As System.Object, e As System.EventArgs) Handles Label13.Click
+
+    End Sub
+
+    Private Sub Arb_Editor_Main_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+
+    End Sub
+
+    Private Sub MouseTraceRadio_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles MouseTraceRadio.CheckedChanged
+
+    End Sub
+
+    Private Sub SGIdnQuery_TextChanged(sender As System.Object, e As System.EventArgs) Handles SGIdnQuery.TextChanged
+
+    End Sub
+
     Private Sub ReadCSVFile_Click(sender As System.Object, e As System.EventArgs) Handles ReadCSVFile.Click
         Dim i As Int32
         Dim Max As Double
