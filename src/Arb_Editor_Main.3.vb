@@ -200,6 +200,14 @@ Partial Public Class Arb_Editor_Main
         Call Disp_StatusBar("オシロ波形転送完了.", CStr(DSO.WaveLength), "ｵｼﾛ波形")
         Exit Sub
 error1:
+        ' As on success, a connected scope is set back to local and closed. A link that has failed
+        ' may refuse GTL, so errors here are passed over.
+        On Error GoTo -1
+        On Error Resume Next
+        If IFConnected Then
+            DSO.SendToDSO("GTL")
+            DSO.Close()
+        End If
         MsgBox("オシロ関連エラーです｡" & vbLf & "装置状態を見直して下さい!", MsgBoxStyle.OkOnly, "確認")
         Call Disp_StatusBar("オシロ関連エラー.", DSO?.WaveLength.ToString(), "ｵｼﾛ波形")
         On Error GoTo 0
@@ -227,7 +235,7 @@ error1:
     End Function
 
 
-    Public Sub GetAdjMaxMin_Log(ByVal maxv As Single, ByRef minv As Single, ByRef xdiv As Double)
+    Public Sub GetAdjMaxMin_Log(ByRef maxv As Single, ByRef minv As Single, ByRef xdiv As Double)
         '最大、最小値から切り良い最大、最小値を求める。
         Dim wm As Double
         ' minv is rounded down to a power of ten, so 0.035 gives 0.01. Zero or negative input

@@ -134,7 +134,7 @@ Partial Public Class Arb_Editor_Main
         ' Moves the samples after the right cursor down to the left cursor and zeroes the freed
         ' tail. With MaxMemorySize=2000000, st=100 and last=300, indices from 1999800 up are
         ' cleared.
-        dwl.CoppyArray(Wavef, last, Wavef, st, MaxMemorySize - last - 1)
+        dwl.CoppyArray(Wavef, last, Wavef, st, MaxMemorySize - last)
         For i = st + MaxMemorySize - last To MaxMemorySize - 1
             Wavef(i) = 0.0
         Next
@@ -172,14 +172,16 @@ Partial Public Class Arb_Editor_Main
         DeviceIDF.Enabled = False
 
 
-        ReDim res_value(Val(DLPoints.Text))
         Check_DL_Param()
+        ReDim res_value(Val(DLPoints.Text))
         Dim points As Integer = Val(DLPoints.Text)
         Disp_StatusBar("SGに編集波形をダウンロードしています.", DLPoints.Text, "波形ﾀﾞｳﾝﾛｰﾄﾞ")
 
         CursorDispCheck.Checked = False
         InterpoEnableCheck.Checked = False
-        ' Any error from here on, including VISA failures, jumps to errortrap.
+        ' Any error from here on, including VISA failures, jumps to errortrap, which closes the
+        ' session if one was opened.
+        sg42 = Nothing
         On Error GoTo errortrap
         If UBound(Wavef) < points Then
             DLPoints.Text = UBound(Wavef)
@@ -343,6 +345,7 @@ Partial Public Class Arb_Editor_Main
         Exit Sub
 
 errortrap:
+        If sg42 IsNot Nothing Then sg42.Close()
         MsgBox("装置接続エラーです｡" & Chr(10) & "装置設定を見直して下さい!", vbOKOnly, "確認")
         Disp_StatusBar("ダウンロード失敗です.", DLPoints.Text, "波形ﾀﾞｳﾝﾛｰﾄﾞ")
         SGSetupBox.Enabled = True
@@ -397,7 +400,7 @@ errortrap:
         End If
     End Sub
 
-    Private Sub Check_Ampl_Offset(ByVal Sample As String, ByVal Soffset As String)
+    Private Sub Check_Ampl_Offset(ByRef Sample As String, ByRef Soffset As String)
         Dim ampl As Double
         Dim offset As Double
         If (IsNumeric(Sample) = True) Then
@@ -473,6 +476,7 @@ errortrap:
         Disp_StatusBar("SGと接続中です.", "", "SG接続")
 
 
+        sg42 = Nothing
         On Error GoTo errortrap
         MakeVisaResource()
         sgiftype = VisaResource.Text & "::INSTR"
@@ -499,6 +503,7 @@ errortrap:
         Exit Sub
 
 errortrap:
+        If sg42 IsNot Nothing Then sg42.Close()
         MsgBox("装置接続エラーです｡" & Chr(10) & "装置設定を見直して下さい!", vbOKOnly, "確認")
         Disp_StatusBar("SGと接続エラー.", "", "SG接続")
         On Error GoTo 0
@@ -629,7 +634,7 @@ errortrap:
             If DataSelectDialog.WFRange1UD.Value > DataSelectDialog.WFRange1UD.Maximum Then DataSelectDialog.WFRange1UD.Value = DataSelectDialog.WFRange1UD.Maximum
         End If
 
-        If (DLPoints.Text > MaxMemorySize) Then DLPoints.Text = MaxMemorySize
+        If (Val(DLPoints.Text) > MaxMemorySize) Then DLPoints.Text = MaxMemorySize
         DataSelectDialog = Nothing
         Dim WaveArithDlg = WaveArithDialog
         WaveArithDlg.WFRange1UD.Minimum = 0

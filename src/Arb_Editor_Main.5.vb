@@ -244,6 +244,13 @@ Myerror:
         If RetVal = MsgBoxResult.No Then
             Exit Sub
         End If
+        ' As in DLOK_Click, the boxes are disabled during the transfer, so no second click reopens
+        ' the session, and any error jumps to errortrap, which closes it.
+        SGSetupBox.Enabled = False
+        DownLoadBox.Enabled = False
+        DeviceIDF.Enabled = False
+        sg42 = Nothing
+        On Error GoTo errortrap
         ' Opens without a lock and with a 2000 ms timeout. This runs only after the user confirms
         ' the resource string, so answering No leaves the instrument untouched.
         sg42 = rm.Open(sgiftype, Ivi.Visa.Interop.AccessMode.NO_LOCK, 2000, "")
@@ -267,6 +274,7 @@ Myerror:
             ' Above 16000 points the download goes ahead only when the *OPT? reply equals this
             ' string exactly.
             If sgoption <> "OFFICAL" Then
+                sg42.Close()
                 MsgBox("転送できません｡", , "SGとの接続")
             Else
                 ToolStripStatusLabel1.Text = "ダウンロード中"
@@ -287,8 +295,7 @@ Myerror:
                     sg42.Write(Bytev, datalen)
                     startdataptr = startdataptr + datalen_A_Pulse
                     ToolStripStatusLabel3.Text = "転送済ﾃﾞｰﾀ:" & startdataptr
-                    ' Keeps the status label repainting, but also lets other events, including a
-                    ' second click on this button, run mid-transfer.
+                    ' Keeps the status label repainting; the disabled boxes keep a second click out.
                     System.Windows.Forms.Application.DoEvents()
                     If continuedata = "END" Then
                         Exit Do
@@ -304,6 +311,19 @@ Myerror:
                 Call MsgBox("ダウンロードしました!", , "SGとの接続")
             End If
         End If
+        SGSetupBox.Enabled = True
+        DownLoadBox.Enabled = True
+        DeviceIDF.Enabled = True
+        Exit Sub
+
+errortrap:
+        If sg42 IsNot Nothing Then sg42.Close()
+        MsgBox("装置接続エラーです｡" & Chr(10) & "装置設定を見直して下さい!", vbOKOnly, "確認")
+        Disp_StatusBar("ダウンロード失敗です.", DLPoints.Text, "波形ﾀﾞｳﾝﾛｰﾄﾞ")
+        SGSetupBox.Enabled = True
+        DownLoadBox.Enabled = True
+        DeviceIDF.Enabled = True
+        On Error GoTo 0
     End Sub
     Private Sub DLPoints_TextChanged(sender As System.Object, e As System.EventArgs) Handles DLPoints.TextChanged
     End Sub
@@ -342,31 +362,34 @@ Myerror:
         OpenFileDialog.Title = "データ読出しファイルを選択してください"
         OpenFileDialog.RestoreDirectory = True
         If (OpenFileDialog.ShowDialog = Windows.Forms.DialogResult.OK) Then
-            RecallDataInf(OpenFileDialog.FileName, DLPoints.Text, DispPoints, pscale, DLAmple.Text, DLOffset.Text, YFullScale,
-                          SG4222Radio.Checked, MemoryopCheck.Checked)
+            If RecallDataInf(OpenFileDialog.FileName, DLPoints.Text, DispPoints, pscale, DLAmple.Text, DLOffset.Text, YFullScale,
+                          SG4222Radio.Checked, MemoryopCheck.Checked) < 0 Then
+                Disp_StatusBar("波形データ読出しエラー.", DLPoints.Text, "波形読出し")
+                Exit Sub
+            End If
             ' Must follow RecallDataInf, which sets DispPoints from the sidecar. The array gets
             ' DispPoints + 1 elements.
             ReDim Wavef(DispPoints)
-            dwl.FileBinRead(OpenFileDialog.FileName, Wavef, DispPoints)
+            Dim ret As Integer = dwl.FileBinRead(OpenFileDialog.FileName, Wavef, DispPoints)
             Disp_Edit_Wave(pscale, 0, DispPoints - 1)
-            Disp_StatusBar("波形データ読出し完了.", DLPoints.Text, "波形読出し")
+            Disp_StatusBar(If(ret < 0, "波形データ読出しエラー.", "波形データ読出し完了."), DLPoints.Text, "波形読出し")
         Else
             Disp_StatusBar("波形データ読出し中止.", DLPoints.Text, "波形読出し")
         End If
     End Sub
     ''' <summary>
     ''' Values come back through ByRef arguments. When the caller passes a control property, VB
-    ''' copies the result back into it on return. With On Error Resume Next, a missing sidecar or a
-    ''' short file leaves the remaining arguments as they were.
+    ''' copies the result back into it on return. A missing sidecar or a short file returns -1 and
+    ''' leaves the remaining arguments as they were.
     ''' </summary>
-    Private Sub RecallDataInf(ByVal filename As String, ByRef dlp As String, ByRef displ As Int32, ByRef pscale() As PointD,
-    ByRef dlample As String, ByRef dloffset As String, ByRef wavemax As Double, ByRef sg4222radio As Boolean, ByRef memorycheck As Boolean)
+    Private Function RecallDataInf(ByVal filename As String, ByRef dlp As String, ByRef displ As Int32, ByRef pscale() As PointD,
+    ByRef dlample As String, ByRef dloffset As String, ByRef wavemax As Double, ByRef sg4222radio As Boolean, ByRef memorycheck As Boolean) As Integer
         Dim l As Integer
         Dim ftxt As String
         Dim filenum As Integer
         Dim strL As String
         Dim item(2) As String
-        On Error Resume Next
+        On Error GoTo Myerror
         l = Len(filename)
         ' The sidecar name replaces the last four characters with ".TXT", so "wave.dat" becomes
         ' "wave.TXT" and only a three-letter extension maps cleanly.
@@ -412,7 +435,14 @@ Myerror:
             memorycheck = .Get_Bool_from_str(item(1))
         End With
         FileClose(filenum)
-    End Sub
+        RecallDataInf = 0
+        Exit Function
+Myerror:
+        If filenum <> 0 Then
+            FileClose(filenum)
+        End If
+        RecallDataInf = -1
+    End Function
     ''' <summary>
     ''' The numeric parameters take the text box contents by implicit conversion, so non-numeric
     ''' text raises an error before the sidecar is opened.

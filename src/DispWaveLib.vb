@@ -128,11 +128,11 @@ Public Class DispWaveLib
 
             For ix = 0 To CLng(npix / 2)
 
-                ' Each pass covers two pixels and scans xstep samples starting at stp +
+                ' Each pass covers two pixels and scans 2*xstep samples starting at stp +
                 ' ix*2*xstep.
                 sstp = stp + ix * xstep * 2 'step each 2 pixcel
                 If sstp < endp Then
-                    sendp = sstp + xstep - 1
+                    sendp = sstp + xstep * 2 - 1
                     If sendp > endp Then sendp = endp
                     ' GetMinMax returns the earlier index first, so the polyline runs forward in
                     ' time inside the block.
@@ -194,12 +194,14 @@ L0:
 
         If xstep < 100 Then
             ReDim dp(endp)
+            ip = 0
             For ix = stp To endp Step byp
-                dp(ix).X = CInt((ts(ix) - PlotScale(0).x) * rwd + PlotRange(0).X)
-                dp(ix).Y = CInt(GetInDivP(wave(ix)))
-                dp(ix) = New Point(dp(ix).X, dp(ix).Y)
+                dp(ip).X = CInt((ts(ix) - PlotScale(0).x) * rwd + PlotRange(0).X)
+                dp(ip).Y = CInt(GetInDivP(wave(ix)))
+                dp(ip) = New Point(dp(ip).X, dp(ip).Y)
+                ip += 1
             Next ix
-            ReDim Preserve dp(ix - 1)
+            ReDim Preserve dp(ip - 1)
 
             dw.DrawLines(PenColor, dp)
 
@@ -349,12 +351,14 @@ L0:
         ' PlotWave.
         If xstep < MARGINX Then
             ReDim dp(endp)
+            ip = 0
             For ix = stp To endp Step byp
                 ox(0) = Math.Floor((ix - PlotScale(0).x) * rwd + PlotRange(0).X + 0.5)
                 ph(0) = Math.Floor(GetInDivP(wave(ix)) + 0.5)
-                dp(ix) = New Point(ox(0), ph(0))
+                dp(ip) = New Point(ox(0), ph(0))
+                ip += 1
             Next ix
-            ReDim Preserve dp(ix - 1)
+            ReDim Preserve dp(ip - 1)
             dw.DrawLines(PenColor, dp)
 
         Else
@@ -370,11 +374,10 @@ L0:
                     sendp = sstp + xstep - 1
                     If sendp > endp Then sendp = endp
                     GetMinMaxI(wave, sstp, sendp, ixp)
-                    ' On this path x is the pixel pair index itself, two adjacent columns per
-                    ' block. It is not mapped through PlotRange or PlotScale.
-                    ox(1) = ix * 2
+                    ' x is mapped through PlotScale and PlotRange, as in PlotWave.
+                    ox(1) = CInt((ixp(0) - PlotScale(0).x) * rwd + PlotRange(0).X)
                     ph(1) = Math.Floor(GetInDivP(wave(ixp(0))) + 0.5)
-                    ox(2) = ix * 2 + 1
+                    ox(2) = CInt((ixp(1) - PlotScale(0).x) * rwd + PlotRange(0).X)
                     ph(2) = Math.Floor(GetInDivP(wave(ixp(1))) + 0.5)
 
                     dp(ip) = New Point(ox(1), ph(1))
@@ -883,6 +886,10 @@ L0:
             End If
             yg.DrawString(s, sp, Brushes.Black, xp, yp)
         Next ip
+        xg.Dispose()
+        yg.Dispose()
+        sp.Dispose()
+        sf.Dispose()
 
     End Sub
     Public Sub GenerateWave(ByVal WaveType As String, ByVal range1 As Integer, ByVal range2 As Integer, ByVal cycles As Integer, ByVal wavef() As Single, ByVal ample As Double, ByVal offset As Double, ByVal phase As Double, ByVal sym As Double, ByVal duty As Double, ByVal stf As Double, ByVal endf As Double)
@@ -914,17 +921,18 @@ L0:
             Case "SQUARE"
 
                 ' Periodic shapes build one cycle at range1 and copy it cycles-1 times behind
-                ' itself. Phase and offset are then applied across the whole range. Both are 0 in
-                ' this first step, so they are not applied twice.
+                ' itself, the last copy running to range2. Phase, per cycle, and offset are then
+                ' applied across the whole range. Both are 0 in this first step, so they are not
+                ' applied twice.
                 Get_Pulse(wavef, ample, 0.0, 0.0, duty, range1, CInt(range1 + dwn - 1))
 
                 ny = range1
                 For ix = 0 To cycles - 2
-                    CoppyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(dwn))
+                    CoppyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(If(ix = cycles - 2, range2 - ny - dwn + 1, Math.Min(dwn, range2 - ny - dwn + 1))))
                     ny = CInt(ny + dwn)
                 Next ix
 
-                Pulus_Phase_Offset(wavef, offset, phase, range1, range2)
+                Pulus_Phase_Offset(wavef, offset, phase / cycles, range1, range2)
 
             Case "RAMP"
 
@@ -932,11 +940,11 @@ L0:
 
                 ny = range1
                 For ix = 0 To cycles - 2
-                    CoppyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(dwn))
+                    CoppyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(If(ix = cycles - 2, range2 - ny - dwn + 1, Math.Min(dwn, range2 - ny - dwn + 1))))
                     ny = CInt(ny + dwn)
                 Next ix
 
-                Pulus_Phase_Offset(wavef, offset, phase, range1, range2)
+                Pulus_Phase_Offset(wavef, offset, phase / cycles, range1, range2)
 
             Case "NOISE"
                 ' A new Random with the default clock-based seed is made on each call.
@@ -953,11 +961,11 @@ L0:
 
                 ny = range1
                 For ix = 0 To cycles - 2
-                    CoppyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(dwn))
+                    CoppyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(If(ix = cycles - 2, range2 - ny - dwn + 1, Math.Min(dwn, range2 - ny - dwn + 1))))
                     ny = CInt(ny + dwn)
                 Next ix
 
-                Pulus_Phase_Offset(wavef, offset, phase, range1, range2)
+                Pulus_Phase_Offset(wavef, offset, phase / cycles, range1, range2)
             Case "DC"
                 For ix = range1 To range2
                     wavef(ix) = offset
@@ -967,21 +975,21 @@ L0:
 
                 ny = range1
                 For ix = 0 To cycles - 2
-                    CoppyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(dwn))
+                    CoppyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(If(ix = cycles - 2, range2 - ny - dwn + 1, Math.Min(dwn, range2 - ny - dwn + 1))))
                     ny = CInt(ny + dwn)
                 Next ix
 
-                Pulus_Phase_Offset(wavef, offset, phase, range1, range2)
+                Pulus_Phase_Offset(wavef, offset, phase / cycles, range1, range2)
             Case "EXPFALL"
                 Get_ExpFall(wavef, ample, 0.0, 0.0, range1, CInt(range1 + dwn - 1))
 
                 ny = range1
                 For ix = 0 To cycles - 2
-                    CoppyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(dwn))
+                    CoppyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(If(ix = cycles - 2, range2 - ny - dwn + 1, Math.Min(dwn, range2 - ny - dwn + 1))))
                     ny = CInt(ny + dwn)
                 Next ix
 
-                Pulus_Phase_Offset(wavef, offset, phase, range1, range2)
+                Pulus_Phase_Offset(wavef, offset, phase / cycles, range1, range2)
             Case "GAUSSIAN"
 
         End Select
@@ -1063,7 +1071,7 @@ L0:
 
         For ix = stp To endp
             nx = ix + ip
-            If nx > endp Then nx = nx - endp + stp
+            If nx > endp Then nx = nx - endp - 1 + stp
             wave(ix) = wavew(nx) + offset
         Next ix
 
@@ -1125,8 +1133,8 @@ L0:
             ' rise to the end. Neighbouring pieces share their end sample.
             rm1 = Math.Round((symetry * (endp - stp + 1) / 200))
             ret = Get_Line(stp, 0.0, CInt(stp + rm1), ample, wave, stp)
-            ' sym 0 makes rm1 zero, so the first piece has no length and the buffer is left
-            ' unchanged.
+            ' sym 0 makes rm1 zero, so the first piece has no length and sets only its end
+            ' sample.
             If ret < 0 Then
                 Exit Sub
             End If
@@ -1189,7 +1197,8 @@ L0:
                 data(ip) = sdata * ip + offset
             Next ip
         Else
-            Get_Line = -1
+            ' A piece of no length sets its one sample to the end value.
+            data(x2) = y2
         End If
 
     End Function
@@ -1233,8 +1242,7 @@ L0:
     ''' and a 5000-sample rest.
     ''' </summary>
     Public Function FileBinRead(ByVal fn As String, ByVal wavef() As Single, ByVal bsize As Integer) As Integer
-        ' Any failure, such as a missing or short file, is skipped silently, and wavef keeps
-        ' whatever was not overwritten.
+        ' A missing or short file returns -1, and wavef keeps whatever was not overwritten.
         On Error Resume Next
         Dim fs As FileStream
         Dim ix As Integer
@@ -1281,6 +1289,7 @@ L0:
             ixx += 4
         Next iax
 
+        If fs Is Nothing OrElse fs.Position < bsize * 4L Then FileBinRead = -1
         fs.Close()
     End Function
     Public Function FileBinWrite(ByVal fn As String, ByVal wavef() As Single, ByVal bsize As Integer) As Integer

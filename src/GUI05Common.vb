@@ -50,7 +50,7 @@ Public Class DSOCtrl
         If (ifdevice = "TCP") Then
             ns.Close()
             dm.Close()
-        Else
+        ElseIf (ifdevice = "USB") Then
             rs.close()
         End If
     End Sub
@@ -156,10 +156,10 @@ Public Class DSOCtrl
         Dim ioff, i, chno, waveleng As Integer
         For i = 0 To 3
             If (UCase(chstr(i)) <> "OFF") Then
-                ' An entry such as "CH2" gives zero-based channel 1. The slot index i is passed as
-                ' wtype, which selects the format and time span.
+                ' An entry such as "CH2" gives zero-based channel 1. Every slot is read as wtype 0,
+                ' whose format follows the acquisition type, over 10 divisions.
                 chno = CInt(Mid(chstr(i), 3, 1)) - 1
-                ioff = Get_Wave(i, chno, wave(i), maxwl)
+                ioff = Get_Wave(0, chno, wave(i), maxwl)
                 ' The returned length is that of the last slot that yielded more than one point.
                 If ioff > 1 Then waveleng = ioff
             End If
@@ -409,10 +409,10 @@ Public Class DSOCtrl
         Else
             Dim ms2 As New System.IO.MemoryStream()
             Do
-                acl = ns.Read(bytes, 0, bytes.Length)
+                acl = scope.Read(bytes, 0, bytes.Length)
                 Application.DoEvents()
                 ms2.Write(bytes, 0, acl)
-            Loop While ns.DataAvailable
+            Loop While If(ifdevice = "TCP", ns.DataAvailable, rs.BytesToRead > 0)
             Setup = ut.GetString(ms2.ToArray())
             ' This drops the final character of the reply.
             Setup = Left(Setup, Setup.Length - 1)

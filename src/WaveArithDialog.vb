@@ -58,8 +58,9 @@ Public Class WaveArithDialog
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Dim fmax, fmin As Double
         ' Wave_Enable is set as soon as a select button is pressed. ArithWaveSelD is shown
-        ' modeless, so this flag does not prove a wave was returned.
-        If Wave_Enable = False Then
+        ' modeless, so this flag does not prove a wave was returned; Wave_Paint builds the result
+        ' only once an operand range has come back.
+        If Wave_Enable = False Or range1_2 = range2_2 Then
             MsgBox("演算波形がありません。", MsgBoxStyle.OkOnly, "確認")
             Return
         End If
@@ -73,8 +74,8 @@ Public Class WaveArithDialog
             .DLPoints.Text = CStr(WFRange2UD.Value + 1)
             .DispPoints = CInt(.DLPoints.Text)
 
-            ' Wave_Paint measures up to WFRange2UD; this measures one point fewer.
-            .Get_Wave_MaxMin(Wavef3, 0, WFRange2UD.Value - 1, fmax, fmin)
+            ' Measures up to WFRange2UD, as Wave_Paint does.
+            .Get_Wave_MaxMin(Wavef3, 0, WFRange2UD.Value, fmax, fmin)
             If Math.Abs(fmax) < Math.Abs(fmin) Then
                 fmax = fmin
             End If
@@ -285,19 +286,8 @@ ErrorHandler: ' Error-handling routine.
         With Arb_Editor_Main
 
             .Get_Wave_MaxMin(Wavef3, 0, newpoints - 1, fmax, fmin)
-
-            ' The peak is the larger magnitude of max and min. The amplitude is twice that peak
-            ' with zero offset, so the main editor sees a wave symmetric about 0.
-            famp = fmax
-            If Math.Abs(fmax) < Math.Abs(fmin) Then
-                famp = fmin
-            End If
-            .YFullScale = Math.Abs(famp)
-            famp = Math.Abs(famp) * 2
-            .DLAmple.Text = CStr(Math.Round(famp, 4, MidpointRounding.AwayFromZero))
-            .DLOffset.Text = "0"
-            .DispPoints = newpoints
-            .DLPoints.Text = CStr(newpoints)
+            ' The main editor's points, amplitude, offset and full scale are left to OK, so a
+            ' repaint followed by Cancel leaves them as they were.
         End With
 
         ' Example: 8192 points give 8192 Mod 1000 = 192, so dispdl = 9000. Exactly 2000 points
@@ -460,11 +450,13 @@ ErrorHandler: ' Error-handling routine.
         ' Any failure, including the main editor having no wave, ends in the message below.
         On Error GoTo ErrExit
         With Arb_Editor_Main
-            pscale = .pscale
+            ' A copy, so the dialog's repaints leave the main editor's scale alone.
+            pscale = .pscale.Clone()
             range2 = .DispPoints - 1
             range1 = 0
-            ' The amplitude shown is half the main editor's full scale span, headroom included.
-            WFAmplitude.Text = CStr(Math.Abs(pscale(1).y - pscale(0).y) / 2)
+            ' The amplitude shown is the main editor's full scale span less the 20% headroom that
+            ' Disp_SourceWave adds back.
+            WFAmplitude.Text = CStr(Math.Abs(pscale(1).y - pscale(0).y) / 1.2)
             ' An empty offset reads back through Val as 0 in Disp_SourceWave.
             WFOffset.Text = ""
         End With

@@ -603,7 +603,7 @@ Partial Class WaveSelDialog
         '
         'SaveFileDialog
         '
-        Me.SaveFileDialog.CheckFileExists = True
+        Me.SaveFileDialog.CheckFileExists = False
         '
         'OpenFileDialog
         '

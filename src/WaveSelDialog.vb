@@ -136,8 +136,10 @@ Public Class WaveSelDialog
         End If
         WFSymmetry = Val(Symmetry.Text)
 
-        ' ReDim without Preserve zeroes every element 0..maxmemorysize, so samples outside
-        ' range1..range2 are 0 in the generated wave.
+        ' The wave shown so far is kept for Undo before ReDim, without Preserve, zeroes every
+        ' element 0..maxmemorysize, so samples outside range1..range2 are 0 in the generated wave.
+        '       ホールド波形ファイルにWavefのデータを移し替える
+        dwl.FileBinWrite(Arb_Editor_Main.ProgLoadPath & WAVE_BUFFER_FILE, Wavef, maxmemorysize)
         ReDim Wavef(maxmemorysize)
 
         '       ・・・以上で’セット完了
@@ -161,9 +163,6 @@ Public Class WaveSelDialog
         End If
 
         With dwl
-            '       ホールド波形ファイルにWavefのデータを移し替える
-            .FileBinWrite(Arb_Editor_Main.ProgLoadPath & WAVE_BUFFER_FILE, Wavef, maxmemorysize)
-
             '       振幅とオフセットから、描画スケールを求める。
             Pscale(0).x = 0
             Pscale(1).x = dispdl
@@ -175,13 +174,12 @@ Public Class WaveSelDialog
 
             Call Arb_Editor_Main.GetAdjMaxMin2(Pscale(1).y, Pscale(0).y)
             .SetPlotScale(Pscale)
-            ' Array assignment copies only the reference, so PlotScale_Backup and Pscale name the
-            ' same array until Pscale is given a new one. Edits to Pscale elements made after this
-            ' point also show up in PlotScale_Backup.
-            PlotScale_Backup = Pscale
+            ' A copy, so edits to Pscale elements made after this point leave PlotScale_Backup
+            ' alone.
+            PlotScale_Backup = Pscale.Clone()
 
             '           ****    表示点数（Dispdl)を書き換える場合　　****
-            Backup_dispdl = range2
+            Backup_dispdl = dispdl
             '           *** 
             .GenerateWave(WFType, range1, range2, cycles, Wavef, WFAmpValue / 2, WFOffsetValue, WFPhaseValue, WFSymmetry,
                           WFDutyValue, WFStartFreq, WFEndFreq)
@@ -331,7 +329,8 @@ Public Class WaveSelDialog
         '       *** 波形挿入範囲が元波形の範囲を超えた場合
         If WFRange1 < range1 Then
             WFRange1UD.Value = range1
-        ElseIf WFRange2 > range2 Then
+        End If
+        If WFRange2 > range2 Then
             WFRange2UD.Value = range2
         End If
         WFRange1 = WFRange1UD.Value
@@ -427,9 +426,9 @@ Public Class WaveSelDialog
 
     Private Sub UndoWave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UndoWave.Click
         '           ****    表示点数（Dispdl)を書き換える場合　　****
-        Pscale = PlotScale_Backup
+        Pscale = PlotScale_Backup.Clone()
         dwl.SetPlotScale(Pscale)
-        ' dispdl gets Backup_dispdl, which holds range2 from the last New or Redisplay. The plot
+        ' dispdl gets Backup_dispdl, the display length from the last New or Redisplay. The plot
         ' then covers 0..dispdl − 1.
         dispdl = Backup_dispdl
         '           *** 
@@ -904,8 +903,8 @@ Err:
 
             '           ここで表示している波形と、そのPscaleをコピーする。
             dwl.CoppyArray(Arb_Editor_Main.Wavef, 0, Wavef, 0, maxmemorysize)
-            ' Shares the main form's scale array rather than copying it.
-            Pscale = Arb_Editor_Main.pscale
+            ' A copy of the main form's scale array, so Insert leaves the main form's scale alone.
+            Pscale = Arb_Editor_Main.pscale.Clone()
             dwl.SetPlotScale(Pscale)
             .DispGridforArbEdit(Arb_Editor_Main.pengrid, Color.Navy, DispWavePic, dwl, MARGINX, MARGINX, True)
             '           CH1では,今のところ１波形のみの描画なのでpench(0)
@@ -919,8 +918,8 @@ Err:
 
         ' The backup is written after the copy, so Undo returns to this wave.
         dwl.FileBinWrite(Arb_Editor_Main.ProgLoadPath & WAVE_BUFFER_FILE, Wavef, maxmemorysize)
-        PlotScale_Backup = Pscale
-        Backup_dispdl = range2                      '  表示点数を、バックアップ
+        PlotScale_Backup = Pscale.Clone()
+        Backup_dispdl = dispdl                      '  表示点数を、バックアップ
         Wave_Enable = True
         Exit Sub
 ER:
@@ -1252,13 +1251,13 @@ ER:
     ''' <summary>
     ''' Values below the current row move up one, the last row is blanked, then the row above the
     ''' last is removed. With AllowUserToAddRows left at its default True, the last row is the
-    ''' grid's new-row slot, which cannot be removed.
+    ''' grid's new-row slot, which cannot be removed, so a grid of that slot alone is left as it is.
     ''' </summary>
     Private Sub CutRow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CutRow.Click
 
         Dim i As Integer
         Dim pline As Integer
-        If DataGridView1.Rows.Count = 0 Then Exit Sub
+        If DataGridView1.Rows.Count < 2 Then Exit Sub
         pline = DataGridView1.CurrentRow.Index
         For i = pline + 1 To DataGridView1.RowCount - 1
 

@@ -183,6 +183,8 @@ Public Class Instruments
                     Reply(s, "0")
                 ElseIf cmd = "ACQ?" Then
                     Reply(s, "N")
+                ElseIf cmd = "CURM?" Then
+                    Reply(s, "OFF")
                 ElseIf cmd.EndsWith(":VDIV?") Then
                     Reply(s, VoltsPerDiv((ch - 1) Mod 4).ToString(Globalization.CultureInfo.InvariantCulture))
                 ElseIf cmd.EndsWith(":OFST?") Then

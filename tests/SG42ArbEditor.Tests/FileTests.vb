@@ -39,6 +39,11 @@ Public Class FileTests
                         End With
                     End Sub, App.ChooseFile(app.Main.SaveFileDialog, file), App.ChooseFile(app.Main.OpenFileDialog, file))
             Assert.True(IO.File.Exists(Path.Combine(app.Dir, "wave.TXT")))
+            IO.File.WriteAllBytes(file, IO.File.ReadAllBytes(file).Take(4000).ToArray())
+            app.Run(Sub()
+                        App.Raise(app.Main.RecallData, "Click")
+                        Assert.Equal("波形データ読出しエラー.", app.Main.ToolStripStatusLabel1.Text)
+                    End Sub, App.ChooseFile(app.Main.OpenFileDialog, file))
         End Using
     End Sub
 

@@ -34,6 +34,10 @@ Public Class RuleTests
                         app.Main.GetAdjMaxMin2(maxv, minv)
                         Assert.Equal(1.0, maxv)
                         Assert.Equal(-1.0, minv)
+                        Dim logMax As Single = 0, logMin As Single = 0.035F
+                        app.Main.GetAdjMaxMin_Log(logMax, logMin, 3)
+                        Assert.Equal(0.01F, logMin, 6)
+                        Assert.Equal(10.0F, logMax, 4)
                     End Sub)
         End Using
     End Sub
@@ -50,5 +54,66 @@ Public Class RuleTests
         Assert.Equal(1.5F, wave(150))
         Assert.Equal(-0.5F, wave(199))
         Assert.Equal(0.0F, wave(200))
+    End Sub
+
+    <Fact>
+    Public Sub GeneratedCyclesFillTheRangeExactlyWithThePhaseOfOneCycle()
+        Dim dwl As New DispWaveLib()
+        Dim wave(999) As Single
+        dwl.GenerateWave("Square", 0, 999, 6, wave, 1, 0, 0, 50, 50, 0, 0)
+        Assert.Equal(wave(999 - 5 * 167), wave(999))
+        dwl.GenerateWave("Square", 0, 999, 3, wave, 1, 0, 0, 50, 50, 0, 0)
+        Assert.Equal(1.0F, wave(999))
+        dwl.GenerateWave("Square", 0, 999, 2, wave, 1, 0, 90, 50, 50, 0, 0)
+        Assert.Equal(1.0F, wave(0))
+        Assert.Equal(-1.0F, wave(125))
+        Assert.Equal(1.0F, wave(375))
+        Dim ramp(9) As Single
+        For i As Integer = 0 To 9
+            ramp(i) = i
+        Next
+        dwl.Pulus_Phase_Offset(ramp, 0, 36, 0, 9)
+        Assert.Equal({1.0F, 2, 3, 4, 5, 6, 7, 8, 9, 0}, ramp)
+        Dim saw(99) As Single
+        dwl.GenerateWave("Ramp", 0, 99, 1, saw, 1, 0, 0, 0, 50, 0, 0)
+        Assert.Equal(1.0F, saw(0))
+        Assert.Equal(1 - 2 * 50 / 99.0F, saw(50), 5)
+    End Sub
+
+    ''' <summary>
+    ''' Draws with pen into a 220 x 100 picture whose plot area is x 10..210, scaled 0..n by -1..1,
+    ''' and tells whether any pixel in columns x0..x1 and rows y0..y1 was drawn.
+    ''' </summary>
+    Private Shared Function Drawn(n As Integer, plot As Action(Of DispWaveLib, Pen), x0 As Integer, x1 As Integer, y0 As Integer, y1 As Integer) As Boolean
+        Using bmp As New Bitmap(220, 100), g As Graphics = Graphics.FromImage(bmp), pen As New Pen(Color.Red)
+            Dim dwl As New DispWaveLib()
+            dwl.SetPlotGraph(g)
+            dwl.SetPlotRange({New Point(10, 0), New Point(210, 100)})
+            dwl.SetPlotScale({New PointD(0, -1), New PointD(n, 1)})
+            plot(dwl, pen)
+            For x As Integer = x0 To x1
+                For y As Integer = y0 To y1
+                    If bmp.GetPixel(x, y).A <> 0 Then Return True
+                Next
+            Next
+            Return False
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub PlotsKeepPeaksAndStayOnTheirSamples()
+        Dim spike(19999) As Single
+        spike(150) = 1
+        Assert.True(Drawn(20000, Sub(d, p) d.PlotWave(p, spike, 0, 19999, 1), 10, 14, 0, 2))
+        Dim flat(99) As Single, ts(99) As Single, flatI(99) As Short
+        For i As Integer = 0 To 99
+            ts(i) = i
+        Next
+        Assert.False(Drawn(100, Sub(d, p) d.PlotWaveXY(p, ts, flat, 50, 99, 1), 0, 100, 0, 40))
+        Assert.True(Drawn(100, Sub(d, p) d.PlotWaveXY(p, ts, flat, 50, 99, 1), 110, 200, 49, 51))
+        Assert.False(Drawn(100, Sub(d, p) d.PlotWaveI(p, flatI, 50, 99, 1), 0, 100, 0, 40))
+        Dim longI(1999) As Short
+        Assert.False(Drawn(2000, Sub(d, p) d.PlotWaveI(p, longI, 0, 1999, 1), 0, 8, 0, 99))
+        Assert.True(Drawn(2000, Sub(d, p) d.PlotWaveI(p, longI, 0, 1999, 1), 10, 200, 49, 51))
     End Sub
 End Class

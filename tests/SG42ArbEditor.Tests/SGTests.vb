@@ -66,6 +66,7 @@ Public Class SGTests
             app.WithInstruments("0", Sub()
                 app.Run(Sub()
                             SetRamp(app.Main, 8192)
+                            app.Main.DLPoints.Text = "all"
                             app.Main.DLFreq.Text = "1000"
                             app.Main.SaveIntMem.Checked = True
                             app.Main.ArbNoUpDown.Value = 3
@@ -97,6 +98,7 @@ Public Class SGTests
             app.WithInstruments("0", Sub()
                 app.Run(Sub()
                             SetRamp(app.Main, 20000)
+                            app.Main.DLAmple.Text = "0.001"
                             app.Main.SaveExtMem.Checked = False
                             app.Main.DLChCombo.SelectedIndex = 1
                             app.Main.DLChOutputOnCheck.Checked = False
@@ -105,6 +107,7 @@ Public Class SGTests
                 App.WaitFor(Function() Logged(":OUTP2 OFF"), "output command")
                 Assert.Equal(3, Regex.Matches(log.ToString(), "SOUR2:DATA:DAC16 VOLATILE,CON, \[5000 points").Count)
                 Assert.True(Logged("SOUR2:DATA:DAC16 VOLATILE,END, [5000 points"))
+                Assert.True(Regex.IsMatch(log.ToString(), "SOUR2:APPL:ARB [^,]*,0.002,0"))
                 Assert.False(Logged("*SAV"))
                 Dim codes() As String = IO.File.ReadAllLines(app.WaveFile)
                 Assert.Equal(20000, codes.Length)
@@ -127,7 +130,12 @@ Public Class SGTests
                         Assert.True(app.Main.SGSetupBox.Enabled)
                         Assert.True(app.Main.DownLoadBox.Enabled)
                         Assert.True(app.Main.DeviceIDF.Enabled)
-                    End Sub, App.Answer(DialogResult.Yes), App.Answer(DialogResult.OK), App.Answer(DialogResult.Yes), App.Answer(DialogResult.OK))
+                        app.Main.ToolStripStatusLabel1.Text = ""
+                        App.Raise(app.Main.LongDataDL, "Click")
+                        Assert.Equal("ダウンロード失敗です.", app.Main.ToolStripStatusLabel1.Text)
+                        Assert.True(app.Main.DownLoadBox.Enabled)
+                    End Sub, App.Answer(DialogResult.Yes), App.Answer(DialogResult.OK), App.Answer(DialogResult.Yes), App.Answer(DialogResult.OK),
+                       App.Answer(DialogResult.Yes), App.Answer(DialogResult.OK))
         End Using
     End Sub
 End Class

@@ -72,6 +72,46 @@ Public Class WaveArithTests
     End Sub
 
     <Fact>
+    Public Sub RepaintsAndCancelLeaveTheEditorAlone()
+        Using app As New App()
+            app.Run(Sub()
+                        With app.Main
+                            For i As Integer = 0 To 499
+                                .Wavef(i) = i / 500.0F
+                            Next
+                            .DispPoints = 500
+                            .DLPoints.Text = "500"
+                            .DLAmple.Text = "2"
+                            .DLOffset.Text = "0.5"
+                            .YFullScale = 1
+                            .pscale(0) = New PointD(0, -3)
+                            .pscale(1) = New PointD(500, 2)
+                        End With
+                        Dim scale() As PointD = app.Main.pscale.Clone()
+                        App.Raise(app.Main.WaveArith, "Click")
+                        Dim dlg = App.Forms().WaveArithDialog
+                        App.Raise(dlg.Redisplay, "Click")
+                        Assert.Equal(5 / 1.2, CDbl(dlg.WFAmplitude.Text), 9)
+                        App.Raise(dlg.ArithWaveSel, "Click")
+                        App.Raise(App.Forms().ArithWaveSelD.Cancel_Button, "Click")
+                        App.Raise(dlg.OK_Button, "Click")
+                        Assert.True(dlg.Visible)
+                        Choose(dlg.ArithWaveSel, "DC", 499, "1", "3")
+                        dlg.WaveArithDialog_Paint(dlg, Nothing)
+                        App.Raise(dlg.Cancel_Button, "Click")
+                        With app.Main
+                            Assert.Equal(500, .DispPoints)
+                            Assert.Equal("500", .DLPoints.Text)
+                            Assert.Equal("2", .DLAmple.Text)
+                            Assert.Equal("0.5", .DLOffset.Text)
+                            Assert.Equal(1.0, .YFullScale)
+                            Assert.Equal(scale, .pscale)
+                        End With
+                    End Sub, App.Answer(DialogResult.OK))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheDialogKeepsItsSettings()
         Using app As New App()
             app.Run(Sub()

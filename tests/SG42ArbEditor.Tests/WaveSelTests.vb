@@ -31,6 +31,12 @@ Public Class WaveSelTests
                             Assert.Equal(Sine(350), .Wavef(350), 5)
                             App.Raise(.UndoWave, "Click")
                             Assert.Equal(Sine(250), .Wavef(250), 5)
+                            .WFRange1UD.Value = 0
+                            .WFRange2UD.Value = 999
+                            App.Raise(.SelectFunc, "Click")
+                            Assert.Equal(0.3F, .Wavef(125), 5)
+                            App.Raise(.UndoWave, "Click")
+                            Assert.Equal(Sine(125), .Wavef(125), 5)
                             App.Raise(.OK_Button, "Click")
                         End With
                         Assert.Equal(Sine(125), app.Main.Wavef(125), 5)
@@ -45,7 +51,6 @@ Public Class WaveSelTests
     Public Sub PointsJoinFromTheGridWhoseRowsAreSavedReadClearedInsertedAndDeleted()
         Using app As New App()
             Dim file As String = Path.Combine(app.Dir, "points.csv")
-            IO.File.WriteAllText(file, "")
             app.Run(Sub()
                         For i As Integer = 0 To 99
                             app.Main.Wavef(i) = 0.25
@@ -67,10 +72,12 @@ Public Class WaveSelTests
                         End With
                     End Sub)
             Dim dlg As WaveSelDialog = app.Main.Invoke(Function() App.Forms().WaveSelDialog)
-            app.Run(Sub() App.Raise(dlg.SaveData, "Click"), App.ChooseFile(dlg.SaveFileDialog, file), App.Answer(DialogResult.OK))
+            app.Run(Sub() App.Raise(dlg.SaveData, "Click"), App.ChooseFile(dlg.SaveFileDialog, file))
             Assert.StartsWith("0,0,0" & vbCrLf & "1,10,1" & vbCrLf & "2,20,-1" & vbCrLf & "3,,", IO.File.ReadAllText(file))
             app.Run(Sub()
                         App.Raise(dlg.ClearList, "Click")
+                        Assert.Equal(1, dlg.DataGridView1.RowCount)
+                        App.Raise(dlg.CutRow, "Click")
                         Assert.Equal(1, dlg.DataGridView1.RowCount)
                         App.Raise(dlg.RecallData, "Click")
                         Assert.Equal("20", dlg.DataGridView1(0, 2).Value)
@@ -82,6 +89,13 @@ Public Class WaveSelTests
                         App.Raise(dlg.CutRow, "Click")
                         Assert.Equal("10", dlg.DataGridView1(0, 1).Value)
                         Assert.Equal("-1", dlg.DataGridView1(1, 2).Value)
+                        Dim scale() As PointD = app.Main.pscale.Clone()
+                        dlg.FuncSelCombo.SelectedIndex = 5
+                        dlg.WFOffset.Text = "3"
+                        App.Raise(dlg.InsertWave, "Click")
+                        Assert.Equal(3.0F, dlg.Wavef(50), 5)
+                        App.Raise(dlg.Cancel_Button, "Click")
+                        Assert.Equal(scale, app.Main.pscale)
                     End Sub, App.ChooseFile(dlg.OpenFileDialog, file))
         End Using
     End Sub
