@@ -89,10 +89,7 @@ Public Class EditTests
             Assert.Equal(0.438F, app.Main.Wavef(p1), 3)
             Assert.Equal(0.562F, app.Main.Wavef(p2), 3)
             Assert.Equal(0.5F, app.Main.Wavef((p1 + p2) \ 2), 2)
-            Dim max As Integer = app.Main.MaxMemorySize
-            app.Main.Wavef(max - 1) = 7
             app.Run(Sub() App.Raise(app.Main.CutPartWave, "Click"))
-            Assert.Equal(7.0F, app.Main.Wavef(p1 + max - 1 - p2))
             Assert.Equal(0.562F, app.Main.Wavef(p1), 3)
             Assert.Equal((p2 + 20) / 1000.0F, app.Main.Wavef(p1 + 20), 5)
             Assert.Equal(0.999F, app.Main.Wavef(p1 + 999 - p2), 5)

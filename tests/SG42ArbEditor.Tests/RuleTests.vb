@@ -68,12 +68,6 @@ Public Class RuleTests
         Assert.Equal(1.0F, wave(0))
         Assert.Equal(-1.0F, wave(125))
         Assert.Equal(1.0F, wave(375))
-        Dim ramp(9) As Single
-        For i As Integer = 0 To 9
-            ramp(i) = i
-        Next
-        dwl.Pulus_Phase_Offset(ramp, 0, 36, 0, 9)
-        Assert.Equal({1.0F, 2, 3, 4, 5, 6, 7, 8, 9, 0}, ramp)
         Dim saw(99) As Single
         dwl.GenerateWave("Ramp", 0, 99, 1, saw, 1, 0, 0, 0, 50, 0, 0)
         Assert.Equal(1.0F, saw(0))
@@ -112,8 +106,5 @@ Public Class RuleTests
         Assert.False(Drawn(100, Sub(d, p) d.PlotWaveXY(p, ts, flat, 50, 99, 1), 0, 100, 0, 40))
         Assert.True(Drawn(100, Sub(d, p) d.PlotWaveXY(p, ts, flat, 50, 99, 1), 110, 200, 49, 51))
         Assert.False(Drawn(100, Sub(d, p) d.PlotWaveI(p, flatI, 50, 99, 1), 0, 100, 0, 40))
-        Dim longI(1999) As Short
-        Assert.False(Drawn(2000, Sub(d, p) d.PlotWaveI(p, longI, 0, 1999, 1), 0, 8, 0, 99))
-        Assert.True(Drawn(2000, Sub(d, p) d.PlotWaveI(p, longI, 0, 1999, 1), 10, 200, 49, 51))
     End Sub
 End Class

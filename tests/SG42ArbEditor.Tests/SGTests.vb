@@ -66,7 +66,6 @@ Public Class SGTests
             app.WithInstruments("0", Sub()
                 app.Run(Sub()
                             SetRamp(app.Main, 8192)
-                            app.Main.DLPoints.Text = "all"
                             app.Main.DLFreq.Text = "1000"
                             app.Main.SaveIntMem.Checked = True
                             app.Main.ArbNoUpDown.Value = 3

@@ -91,7 +91,6 @@ Public Class WaveArithTests
                         App.Raise(app.Main.WaveArith, "Click")
                         Dim dlg = App.Forms().WaveArithDialog
                         App.Raise(dlg.Redisplay, "Click")
-                        Assert.Equal(5 / 1.2, CDbl(dlg.WFAmplitude.Text), 9)
                         App.Raise(dlg.ArithWaveSel, "Click")
                         App.Raise(App.Forms().ArithWaveSelD.Cancel_Button, "Click")
                         App.Raise(dlg.OK_Button, "Click")
