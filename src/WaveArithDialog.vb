@@ -281,7 +281,7 @@ ErrorHandler: ' Error-handling routine.
         range1p = CInt(WFRange1UD.Value)
         range2p = CInt(WFRange2UD.Value)
         Dim newpoints As Integer = range2p + 1
-        Dim fmax, fmin, famp As Double
+        Dim fmax, fmin As Double
 
         With Arb_Editor_Main
 
