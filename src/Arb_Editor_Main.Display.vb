@@ -163,13 +163,13 @@ Partial Public Class Arb_Editor_Main
                 Call GetAdjMaxMin2(pscale(1).y, pscale(0).y)
                 dwl.SetPlotScale(pscale)
 
-                Call dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, MARGINX, MARGINX, True)
+                Call dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 10, 10, True)
                 dwl.PlotWave(pench(0), wave.Wf, 0, DSO.WaveLength - 1, 1)
-                ' Records of 5,000,000 points or more get a 5-pixel x margin instead of MARGINX.
+                ' Records of 5,000,000 points or more get 5 x divisions instead of 10.
                 If DSO.WaveLength < 5000000 Then
-                    dwl.PlotXYAxisScale(XAxisScalePB, MARGINX, YAxisScalePB, MARGINX)
+                    dwl.PlotXYAxisScale(XAxisScalePB, 10, YAxisScalePB, 10)
                 Else
-                    dwl.PlotXYAxisScale(XAxisScalePB, 5, YAxisScalePB, MARGINX)
+                    dwl.PlotXYAxisScale(XAxisScalePB, 5, YAxisScalePB, 10)
                 End If
                 DSO.SendToDSO("GTL")
                 DSO.Close()
@@ -307,7 +307,7 @@ error1:
             ElseIf v2 < 5 Then
                 v2 = 5
             Else
-                v2 = MARGINX
+                v2 = 10
             End If
             GetScaleOverV = v2 * (10 ^ v1)
             If fval2 < 0.0 Then GetScaleOverV = -GetScaleOverV
@@ -333,10 +333,10 @@ error1:
                 v2 = 1
             ElseIf v2 < 5 Then
                 v2 = 2
-            ElseIf v2 < MARGINX Then
+            ElseIf v2 < 10 Then
                 v2 = 5
             Else
-                v2 = MARGINX
+                v2 = 10
             End If
             GetScaleUnderV = v2 * (10 ^ v1)
             If fval2 < 0.0 Then GetScaleUnderV = -GetScaleUnderV
@@ -411,8 +411,8 @@ error1:
             rn = 5
         ElseIf rn <= 8 Then
             rn = 8
-        ElseIf rn <= MARGINX Then
-            rn = MARGINX
+        ElseIf rn <= 10 Then
+            rn = 10
         End If
         RoundVdiv = rn * vf
     End Function
@@ -424,9 +424,9 @@ error1:
     Public Sub Disp_Edit_Wave(ByVal pscale() As PointD, ByVal stp As Integer, ByVal endp As Integer)
         Call GetAdjMaxMin2(pscale(1).y, pscale(0).y)
         dwl.SetPlotScale(pscale)
-        Call dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 20, MARGINX, True)
+        Call dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 20, 10, True)
         dwl.PlotWave(pench(0), Wavef, stp, endp, 1)
-        dwl.PlotXYAxisScale(XAxisScalePB, MARGINX, YAxisScalePB, MARGINX)
+        dwl.PlotXYAxisScale(XAxisScalePB, 10, YAxisScalePB, 10)
         ' Resetting these makes the next interpolation click start a new stroke.
         MouseUpp(0) = 0
         MouseOpinitFlag = True
@@ -515,7 +515,7 @@ error1:
                         ' even one.
                         Wavef(MouseUppS(0)) = MouseUppS(1)
                     End If
-                    Call dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 20, MARGINX, True)
+                    Call dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 20, 10, True)
                     dwl.PlotWave(pench(0), Wavef, 0, dp0x - 1, 1)
                     Exit Sub
                 Else
@@ -548,7 +548,7 @@ error1:
                             Exit Sub
                         End If
                     End If
-                    Call dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 20, MARGINX, True)
+                    Call dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 20, 10, True)
                     dwl.PlotWave(pench(0), Wavef, 0, dp0x - 1, 1)
                     ' This point becomes the start of the next segment, so successive clicks build
                     ' a connected line.
@@ -667,7 +667,7 @@ fin:
                 Wavef(MouseDownpS(0)) = MouseDownpS(1)
             End If
             If PbClearCounter Mod 3 = 0 Then        ' 高速化のために３回に１回の割合で表示
-                Call dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 20, MARGINX, True)
+                Call dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 20, 10, True)
             End If
             dwl.PlotWave(pench(0), Wavef, 0, i - 1, 2)
             ' The current point becomes the segment start for the next move.
@@ -687,7 +687,7 @@ fin:
         If InterpoEnableCheck.Checked = True Then
             i = DispPoints
             ' The full grid is redrawn here because drag moves redraw it only every third time.
-            Call dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 20, MARGINX, True)
+            Call dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 20, 10, True)
             dwl.PlotWave(pench(0), Wavef, 0, i - 1, 2)
         ElseIf CursorNO >= 0 And (CursorDispCheck.Checked = True) Then
             Call Disp_Wave_Axis_CopyCursor((DispCursor1Flag))
@@ -706,7 +706,7 @@ fin:
         ' 波形表示をする。
         Dim tmppoint As Integer
         tmppoint = DispPoints
-        Call dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 20, MARGINX, True)
+        Call dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 20, 10, True)
         dwl.PlotWave(pench(0), Wavef, 0, tmppoint - 1, 2)
         ' コピーカーソル範囲表示をする
         If CursorDispCheck.Checked = True Then

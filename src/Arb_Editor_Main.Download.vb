@@ -27,7 +27,7 @@ Partial Public Class Arb_Editor_Main
             CurrentCursorP(1) = i
             CursorNO = -1
         Else
-            dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 20, MARGINX, True)
+            dwl.DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 20, 10, True)
             dwl.PlotWave(pench(0), Wavef, 0, point - 1, 2)
             MouseXP.Text = ""
             MouseYP.Text = ""
@@ -528,9 +528,8 @@ errortrap:
         For i = 1 To rp
             rchar = Mid(rbuf, i, 1) ' 一文字取得
             Buf = Asc(rchar) ' その文字のアスキーコードを取得
-            ' MARGINX is 10, which is the LF code. The reply stops at the first LF or CR and NULs
-            ' are dropped, so changing MARGINX would change this terminator test.
-            If Buf = MARGINX Or Buf = 13 Then ' 改行コードなら終わり
+            ' The reply stops at the first LF (10) or CR (13), and NULs are dropped.
+            If Buf = 10 Or Buf = 13 Then ' 改行コードなら終わり
                 Exit For
             ElseIf Buf <> 0 Then
                 Work = Work & rchar

@@ -224,7 +224,7 @@ Myerror:
         ReDim Wavef(16000000)
         With dwl
             '任意の波形を生成する
-            .GenerateWave("SINE", 0, totaldatalen, MARGINX + 0, Wavef, am / 2, 0, 0, 0, 0, 0, 0)
+            .GenerateWave("SINE", 0, totaldatalen, 10, Wavef, am / 2, 0, 0, 0, 0, 0, 0)
             pscale(0).x = 0
             pscale(1).x = totaldatalen
             ' The plot range is 20% wider than the peak: an amplitude of 2 gives -1.2 to 1.2.

@@ -223,7 +223,7 @@ Partial Public Class Arb_Editor_Main
         Me.Label14.AutoSize = True
         Me.Label14.Location = New System.Drawing.Point(763, 4)
         Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(MARGINX, 12)
+        Me.Label14.Size = New System.Drawing.Size(10, 12)
         Me.Label14.TabIndex = 103
         Me.Label14.Text = ")"
         '
@@ -608,7 +608,7 @@ Partial Public Class Arb_Editor_Main
         'ArbNoUpDown
         '
         Me.ArbNoUpDown.Location = New System.Drawing.Point(114, 164)
-        Me.ArbNoUpDown.Maximum = New Decimal(New Integer() {MARGINX, 0, 0, 0})
+        Me.ArbNoUpDown.Maximum = New Decimal(New Integer() {10, 0, 0, 0})
         Me.ArbNoUpDown.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Me.ArbNoUpDown.Name = "ArbNoUpDown"
         Me.ArbNoUpDown.Size = New System.Drawing.Size(42, 19)
@@ -696,7 +696,7 @@ Partial Public Class Arb_Editor_Main
         'Label1
         '
         Me.Label1.AutoSize = True
-        Me.Label1.Location = New System.Drawing.Point(178, MARGINX)
+        Me.Label1.Location = New System.Drawing.Point(178, 10)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(44, 12)
         Me.Label1.TabIndex = 31
@@ -917,7 +917,7 @@ Partial Public Class Arb_Editor_Main
         '
         'GPIBRadio
         '
-        Me.GPIBRadio.Location = New System.Drawing.Point(MARGINX, 53)
+        Me.GPIBRadio.Location = New System.Drawing.Point(10, 53)
         Me.GPIBRadio.Name = "GPIBRadio"
         Me.GPIBRadio.Size = New System.Drawing.Size(53, 15)
         Me.GPIBRadio.TabIndex = 107
@@ -928,7 +928,7 @@ Partial Public Class Arb_Editor_Main
         'TCPIpRadio
         '
         Me.TCPIpRadio.AutoSize = True
-        Me.TCPIpRadio.Location = New System.Drawing.Point(MARGINX, 34)
+        Me.TCPIpRadio.Location = New System.Drawing.Point(10, 34)
         Me.TCPIpRadio.Name = "TCPIpRadio"
         Me.TCPIpRadio.Size = New System.Drawing.Size(67, 16)
         Me.TCPIpRadio.TabIndex = 106
@@ -939,7 +939,7 @@ Partial Public Class Arb_Editor_Main
         '
         Me.USBRadio.AutoSize = True
         Me.USBRadio.Checked = True
-        Me.USBRadio.Location = New System.Drawing.Point(MARGINX, 16)
+        Me.USBRadio.Location = New System.Drawing.Point(10, 16)
         Me.USBRadio.Name = "USBRadio"
         Me.USBRadio.Size = New System.Drawing.Size(49, 16)
         Me.USBRadio.TabIndex = 105
@@ -962,7 +962,7 @@ Partial Public Class Arb_Editor_Main
         'SG4262Radio
         '
         Me.SG4262Radio.AutoSize = True
-        Me.SG4262Radio.Location = New System.Drawing.Point(MARGINX, 40)
+        Me.SG4262Radio.Location = New System.Drawing.Point(10, 40)
         Me.SG4262Radio.Name = "SG4262Radio"
         Me.SG4262Radio.Size = New System.Drawing.Size(68, 16)
         Me.SG4262Radio.TabIndex = 106
@@ -973,7 +973,7 @@ Partial Public Class Arb_Editor_Main
         '
         Me.SG4222Radio.AutoSize = True
         Me.SG4222Radio.Checked = True
-        Me.SG4222Radio.Location = New System.Drawing.Point(MARGINX, 19)
+        Me.SG4222Radio.Location = New System.Drawing.Point(10, 19)
         Me.SG4222Radio.Name = "SG4222Radio"
         Me.SG4222Radio.Size = New System.Drawing.Size(68, 16)
         Me.SG4222Radio.TabIndex = 105

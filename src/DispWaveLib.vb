@@ -239,7 +239,6 @@ L0:
     End Sub
 
     Public Sub DispWave(ByVal pengrid As Pen, ByVal ch As Integer, ByVal wavepic As PictureBox, ByVal dwl As DispWaveLib, dso As DSOCtrl, ByRef stp As Integer, ByRef endp As Integer)
-        Const MARGINX As Integer = 10
         Dim t1 As Single
         Dim t2 As Single
         Dim sdp(1) As Point
@@ -260,8 +259,8 @@ L0:
         dwl.SetPlotGraph(dw)
         dw.Clear(Color.Navy)
         dwl.SetPlotRange(sdp)
-        ' MARGINX is passed as the count here, giving 10 x divisions and 8 y divisions.
-        dwl.PlotGrid(pengrid, MARGINX, 8)
+        ' 10 x divisions and 8 y divisions.
+        dwl.PlotGrid(pengrid, 10, 8)
         sdps(0).x = t1
         ' Eight vertical divisions, four on each side of the offset-shifted zero. The x range is
         ' in seconds, from sample index times DeltaX.
@@ -272,7 +271,6 @@ L0:
 
     End Sub
     Public Sub DispGridforArbEdit(ByVal pengrid As Pen, ByVal gridbackcolor As Color, ByVal wavepic As PictureBox, ByVal dwl As DispWaveLib, ByVal xdiv As Integer, ByVal ydiv As Integer, ByVal grid As Boolean)
-        Const MARGINX As Integer = 10
         Dim sdp(1) As Point
         Dim dw As Graphics
 
@@ -291,7 +289,6 @@ L0:
     End Sub
 
     Public Sub DispWave2(ByVal pengrid As Pen, ByVal ch As Integer, ByVal wavepic As PictureBox, ByVal dwl As DispWaveLib, dso As DSOCtrl, ByRef stp As Integer, ByRef endp As Integer, ByVal grid As Boolean)
-        Const MARGINX As Integer = 10
         Dim sdp(1) As Point
         Dim sdps(1) As PointD
         Dim dw As Graphics
@@ -308,7 +305,7 @@ L0:
         dwl.SetPlotRange(sdp)
         If grid = True Then
             ' 16 x divisions and 10 y divisions.
-            dwl.PlotGrid(pengrid, 16, MARGINX)
+            dwl.PlotGrid(pengrid, 16, 10)
         End If
 
         sdps(0).x = dso.xs(0)
@@ -347,9 +344,8 @@ L0:
         If sdx * wdy = 0 Then Exit Sub
         xstep = CInt((endp - stp + 1) / wdx)      'number of data averaged
 
-        ' The threshold here is the class constant MARGINX (10), lower than the 100 used by
-        ' PlotWave.
-        If xstep < MARGINX Then
+        ' The threshold here is 10, lower than the 100 used by PlotWave.
+        If xstep < 10 Then
             ReDim dp(endp)
             ip = 0
             For ix = stp To endp Step byp

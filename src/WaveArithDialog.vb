@@ -1,5 +1,4 @@
 Public Class WaveArithDialog
-    Public Const MARGINX = 10
     Public Const XSCALEMIN = 0
     Public Const XSCALEMAX = 8192
     Public Const XSCALEMAX2M = 2000000
@@ -140,7 +139,7 @@ Public Class WaveArithDialog
 
             '-----  Display grid and wave on DispWavePic
             .SetPlotScale(pscale)
-            .DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, MARGINX, MARGINX, True)
+            .DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 10, 10, True)
             .PlotWave(pench(0), Wavef, range1, range2, 1)
             .PlotXYAxisScale(SXaxisScalePB, 5, SYaxisScalePB, 5)
         End With
@@ -244,7 +243,7 @@ ErrorHandler: ' Error-handling routine.
             GetAdjMaxMin2(pscale(1).y, pscale(0).y)
             '-----  Display grid and wave on ArithWavePB
             .SetPlotScale(pscale)
-            .DispGridforArbEdit(pengrid, Color.Navy, ArithWavePB, dwl, MARGINX, MARGINX, True)
+            .DispGridforArbEdit(pengrid, Color.Navy, ArithWavePB, dwl, 10, 10, True)
             .PlotWave(pench(0), Wavef2, range1p, range2p, 1)
             .PlotXYAxisScale(AXAxisScalePB, 5, AYAxisScalePB, 5)
         End With
@@ -307,7 +306,7 @@ ErrorHandler: ' Error-handling routine.
         '-----  Display grid and wave on ArithResultPB
         With dwl
             .SetPlotScale(pscale)
-            .DispGridforArbEdit(pengrid, Color.Navy, ArithResultPB, dwl, MARGINX, MARGINX, True)
+            .DispGridforArbEdit(pengrid, Color.Navy, ArithResultPB, dwl, 10, 10, True)
             .PlotWave(pench(0), Wavef3, range1p, range2p, 1)
             .PlotXYAxisScale(XAxisScalePB, 5, YAxisScalePB, 5)
         End With
@@ -353,8 +352,7 @@ ErrorHandler: ' Error-handling routine.
             ElseIf linear < 5 Then
                 linear = 5
             Else
-                ' MARGINX is 10, so the top step is 10 × 10^n.
-                linear = MARGINX
+                linear = 10
             End If
             GetScaleOverV = linear * (10 ^ base10)
             If fval2 < 0 Then
@@ -383,10 +381,10 @@ ErrorHandler: ' Error-handling routine.
                 linear = 1
             ElseIf linear < 5 Then
                 linear = 2
-            ElseIf linear < MARGINX Then
+            ElseIf linear < 10 Then
                 linear = 5
             Else
-                linear = MARGINX
+                linear = 10
             End If
             GetScaleUnderV = linear * (10 ^ base10)
             If fval2 < 0 Then
@@ -475,7 +473,7 @@ ErrorHandler: ' Error-handling routine.
             dwl.CoppyArray(Arb_Editor_Main.Wavef, 0, Wavef, 0, maxmemorysize)
             '-----  Display grid and wave on DispWavePic
             .SetPlotScale(pscale)
-            .DispGridforArbEdit(Arb_Editor_Main.pengrid, Color.Navy, DispWavePic, dwl, MARGINX, MARGINX, True)
+            .DispGridforArbEdit(Arb_Editor_Main.pengrid, Color.Navy, DispWavePic, dwl, 10, 10, True)
             .PlotWave(Arb_Editor_Main.pench(0), Wavef, range1, range2, 1)
             .PlotXYAxisScale(SXaxisScalePB, 5, SYaxisScalePB, 5)
         End With

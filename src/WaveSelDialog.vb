@@ -184,13 +184,13 @@ Public Class WaveSelDialog
             .GenerateWave(WFType, range1, range2, cycles, Wavef, WFAmpValue / 2, WFOffsetValue, WFPhaseValue, WFSymmetry,
                           WFDutyValue, WFStartFreq, WFEndFreq)
             ' The grid is drawn before the trace, so the trace lies on top.
-            .DispGridforArbEdit(Arb_Editor_Main.pengrid, Color.Navy, DispWavePic, dwl, MARGINX, MARGINX, True)
+            .DispGridforArbEdit(Arb_Editor_Main.pengrid, Color.Navy, DispWavePic, dwl, 10, 10, True)
             .PlotWave(Arb_Editor_Main.pench(0), Wavef, range1, range2, 1)
-            ' Spans over 10000 samples pass 5 instead of MARGINX for the X axis.
+            ' Spans over 10000 samples get 5 x divisions instead of 10.
             If (Pscale(1).x <= 10000) Then
-                .PlotXYAxisScale(XAxisScalePB, MARGINX, YAxisScalePB, MARGINX)
+                .PlotXYAxisScale(XAxisScalePB, 10, YAxisScalePB, 10)
             Else
-                .PlotXYAxisScale(XAxisScalePB, 5, YAxisScalePB, MARGINX)
+                .PlotXYAxisScale(XAxisScalePB, 5, YAxisScalePB, 10)
             End If
         End With
         ' The generated wave is also copied into WaveArithDialog.Wavef.
@@ -375,7 +375,7 @@ Public Class WaveSelDialog
             '       指定範囲に基本波形を上書きする
             .GenerateWave(WFType, WFRange1, WFRange2, cycles, Wavef, WFAmpValue / 2, WFOffsetValue, WFPhaseValue, WFSymmetry,
                           WFDutyValue, WFStartFreq, WFEndFreq)
-            .DispGridforArbEdit(Arb_Editor_Main.pengrid, Color.Navy, DispWavePic, dwl, MARGINX, MARGINX, True)
+            .DispGridforArbEdit(Arb_Editor_Main.pengrid, Color.Navy, DispWavePic, dwl, 10, 10, True)
             Pscale(0).x = 0
             Pscale(1).x = dispdl
 
@@ -410,9 +410,9 @@ Public Class WaveSelDialog
             ' The whole base range is replotted, not just the inserted span.
             .PlotWave(Arb_Editor_Main.pench(0), Wavef, range1, range2, 1)
             If (Pscale(1).x <= 10000) Then
-                .PlotXYAxisScale(XAxisScalePB, MARGINX, YAxisScalePB, MARGINX)
+                .PlotXYAxisScale(XAxisScalePB, 10, YAxisScalePB, 10)
             Else
-                .PlotXYAxisScale(XAxisScalePB, 5, YAxisScalePB, MARGINX)
+                .PlotXYAxisScale(XAxisScalePB, 5, YAxisScalePB, 10)
             End If
         End With
 
@@ -435,12 +435,12 @@ Public Class WaveSelDialog
         With dwl
             '       ホールドされていたwavefのデータを背景バッファーファイルから読み戻す
             .FileBinRead(Arb_Editor_Main.ProgLoadPath & WAVE_BUFFER_FILE, Wavef, maxmemorysize)
-            .DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, MARGINX, MARGINX, True)
+            .DispGridforArbEdit(pengrid, Color.Navy, DispWavePic, dwl, 10, 10, True)
             .PlotWave(pench(0), Wavef, 0, dispdl - 1, 1)
             If (Pscale(1).x <= 10000) Then
-                .PlotXYAxisScale(XAxisScalePB, MARGINX, YAxisScalePB, MARGINX)
+                .PlotXYAxisScale(XAxisScalePB, 10, YAxisScalePB, 10)
             Else
-                .PlotXYAxisScale(XAxisScalePB, 5, YAxisScalePB, MARGINX)
+                .PlotXYAxisScale(XAxisScalePB, 5, YAxisScalePB, 10)
             End If
         End With
 
@@ -661,8 +661,8 @@ Public Class WaveSelDialog
     End Sub
 
     ''' <summary>
-    ''' Redraws on every form paint so the preview survives being covered, using 8 instead of
-    ''' MARGINX. range1 and range2 are those of the last New, Redisplay or point join.
+    ''' Redraws on every form paint so the preview survives being covered, using 8
+    ''' divisions instead of 10. range1 and range2 are those of the last New, Redisplay or point join.
     ''' </summary>
     Private Sub WaveSelDialog_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
 
@@ -906,13 +906,13 @@ Err:
             ' A copy of the main form's scale array, so Insert leaves the main form's scale alone.
             Pscale = Arb_Editor_Main.pscale.Clone()
             dwl.SetPlotScale(Pscale)
-            .DispGridforArbEdit(Arb_Editor_Main.pengrid, Color.Navy, DispWavePic, dwl, MARGINX, MARGINX, True)
+            .DispGridforArbEdit(Arb_Editor_Main.pengrid, Color.Navy, DispWavePic, dwl, 10, 10, True)
             '           CH1では,今のところ１波形のみの描画なのでpench(0)
             .PlotWave(Arb_Editor_Main.pench(0), Wavef, range1, range2, 1)
             If (Pscale(1).x <= 10000) Then
-                .PlotXYAxisScale(XAxisScalePB, MARGINX, YAxisScalePB, MARGINX)
+                .PlotXYAxisScale(XAxisScalePB, 10, YAxisScalePB, 10)
             Else
-                .PlotXYAxisScale(XAxisScalePB, 5, YAxisScalePB, MARGINX)
+                .PlotXYAxisScale(XAxisScalePB, 5, YAxisScalePB, 10)
             End If
         End With
 
@@ -1087,7 +1087,7 @@ ER:
             i += 1
         Loop
         With dwl
-            .DispGridforArbEdit(Arb_Editor_Main.pengrid, Color.Navy, DispWavePic, dwl, MARGINX, MARGINX, True)
+            .DispGridforArbEdit(Arb_Editor_Main.pengrid, Color.Navy, DispWavePic, dwl, 10, 10, True)
             Pscale(0).x = 0
             Pscale(1).x = dispdl
 
@@ -1122,9 +1122,9 @@ ER:
 
             .PlotWave(Arb_Editor_Main.pench(0), Wavef, range1, range2, 1)
             If (Pscale(1).x <= 10000) Then
-                .PlotXYAxisScale(XAxisScalePB, MARGINX, YAxisScalePB, MARGINX)
+                .PlotXYAxisScale(XAxisScalePB, 10, YAxisScalePB, 10)
             Else
-                .PlotXYAxisScale(XAxisScalePB, 5, YAxisScalePB, MARGINX)
+                .PlotXYAxisScale(XAxisScalePB, 5, YAxisScalePB, 10)
             End If
         End With
 
