@@ -1,7 +1,7 @@
 Partial Class Arb_Editor_Main
     Inherits System.Windows.Forms.Form
 
-    Private timestamp(15000000) As Single
+    Private timestamp(DATA_MAX) As Single
     Private dwl As DispWaveLib = New DispWaveLib()
     Private dwl2 As DispWaveLib = New DispWaveLib()
     Public pengrid As Pen = New Pen(Color.White, 1.0F)
@@ -11,7 +11,7 @@ Partial Class Arb_Editor_Main
     Private YLabel(3) As System.Windows.Forms.Label
     Private XLabel(3) As System.Windows.Forms.Label
     Private ChName(3) As String
-    Public Wavef(16000000) As Single
+    Public Wavef(XSCALEMAX16M) As Single
     Public pscale(1) As PointD
     Private FuncSetup(2) As Arb_Editor_Main.FunctionSetup
     Private rm As Ivi.Visa.Interop.ResourceManager = New Ivi.Visa.Interop.ResourceManager()

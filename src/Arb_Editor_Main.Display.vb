@@ -85,8 +85,8 @@ Partial Public Class Arb_Editor_Main
 
         ' Each buffer gets 15,000,001 elements and loses its previous contents. This runs before
         ' the error handler is set, so a failed allocation does not reach error1.
-        ReDim wave.Wf(15000000)
-        ReDim wave.Wi(15000000)
+        ReDim wave.Wf(DATA_MAX)
+        ReDim wave.Wi(DATA_MAX)
         ReDim wave.Wfs(1)
         ReDim wave.Wis(1)
         Call Disp_StatusBar("オシロから編集波形を転送します.", "", "ｵｼﾛ波形")
@@ -220,12 +220,12 @@ error1:
         InitDevice = -1
         If iftype = IO_INTERFACE.TCP Then
             ddd = MsgBox("インタフェースはTCP：" & IPAddress & "です｡接続OK?", MsgBoxStyle.OkCancel, "確認")
-            ' A return of 2 is Cancel. The function then returns -1 and no DSO object is made.
-            If ddd = 2 Then Exit Function
+            ' On Cancel the function returns -1 and no DSO object is made.
+            If ddd = MsgBoxResult.Cancel Then Exit Function
             DSO = New DSOCtrl(rs232c, IPAddress, 5198, 0)
         Else
             ddd = MsgBox("インタフェースはUSB(" & IPAddress & ")です｡接続OK?", MsgBoxStyle.OkCancel, "確認")
-            If ddd = 2 Then Exit Function
+            If ddd = MsgBoxResult.Cancel Then Exit Function
             ' Up to three characters after "COM" are passed as the port, so "COM12" gives "12".
             ' The link runs at 38400 baud.
             DSO = New DSOCtrl(rs232c, "", Mid(IPAddress, 4, 3), 38400)

@@ -221,7 +221,7 @@ Myerror:
         totaldatalen = Val(DLPoints.Text)
         Dim am As Double = Val(DLAmple.Text)
         ' Sized for the largest download, 16000001 elements, whatever DLPoints holds.
-        ReDim Wavef(16000000)
+        ReDim Wavef(XSCALEMAX16M)
         With dwl
             '任意の波形を生成する
             .GenerateWave("SINE", 0, totaldatalen, 10, Wavef, am / 2, 0, 0, 0, 0, 0, 0)
@@ -582,7 +582,7 @@ Myerror:
         If (OpenFileDialog.ShowDialog = Windows.Forms.DialogResult.OK) Then
             ' Sized to the 16000001-element maximum before the read, since the CSV row count is
             ' not known ahead of time.
-            ReDim Wavef(16000000)
+            ReDim Wavef(XSCALEMAX16M)
             ' SkipLines falls back to 0, ColNo to 1 and CsvDataRate to 1 when non-numeric or out
             ' of range, so CsvFileRead gets SkipLines of 0 or more and ColNo of 1 or more.
             If IsNumeric(SkipLines.Text) = False Then

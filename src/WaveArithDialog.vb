@@ -9,9 +9,9 @@ Public Class WaveArithDialog
     ''' <summary>
     ''' Upper bound 16,000,000 gives 16,000,001 elements, one past the largest 16M point count.
     ''' </summary>
-    Public Wavef(16 * 1000 * 1000) As Single
-    Public Wavef2(16 * 1000 * 1000) As Single
-    Public Wavef3(16 * 1000 * 1000) As Single
+    Public Wavef(XSCALEMAX16M) As Single
+    Public Wavef2(XSCALEMAX16M) As Single
+    Public Wavef3(XSCALEMAX16M) As Single
     Private maxmemorysize As Integer
     Private pscale(1) As PointD
     Private range1 As Integer   ' 波形の開始ポイント
@@ -395,10 +395,8 @@ ErrorHandler: ' Error-handling routine.
 
     ' 常用対数値を求める
     Private Function log10(ByVal X As Double) As Double
-        ' This constant is ln 10, so the result is the base-10 logarithm.
-        Dim I10 As Double = 2.302585093
         If X > 0 Then
-            Return (Math.Log(X) / I10)
+            Return (Math.Log(X) / Arb_Editor_Main.Clog10)
         Else
             ' Callers check for zero first, so this fallback is only reached by direct use.
             Return -40

@@ -27,7 +27,7 @@ Public Class WaveSelDialog
     ''' An upper bound of 16000000 gives 16000001 elements. New and Redisplay reallocate it to
     ''' maxmemorysize.
     ''' </summary>
-    Public Wavef(16000000) As Single
+    Public Wavef(XSCALEMAX16M) As Single
 
     Public dispdl As Integer
     Public Backup_dispdl As Integer
