@@ -32,8 +32,8 @@ Partial Class Arb_Editor_Main
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
         If Disposing Then
-            If Not d Then
-                d = True
+            If Not disposed Then
+                disposed = True
             End If
             If components IsNot Nothing Then
                 components.Dispose()

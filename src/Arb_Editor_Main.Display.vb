@@ -176,7 +176,7 @@ Partial Public Class Arb_Editor_Main
                 Timer1.Enabled = False
                 ' maxix is the smaller of the captured length and the last index of Wavef.
                 If UBound(Wavef) < DSO.WaveLength Then maxix = UBound(Wavef) Else maxix = DSO.WaveLength
-                Call dwl.CoppyArray(wave.Wf, 0, Wavef, 0, maxix)
+                Call dwl.CopyArray(wave.Wf, 0, Wavef, 0, maxix)
                 Call Get_Wave_MaxMin(Wavef, 0, maxix - 1, ymax, ymin)
                 ' The full scale is the larger magnitude: max 1.2 and min -1.5 give 1.5 and an
                 ' amplitude text of 3.
@@ -215,17 +215,17 @@ error1:
 
 
     Private Function InitDevice(iftype As Integer, rs232c As Object, IPAddress As String) As Integer
-        Dim ddd As Integer
+        Dim ret As Integer
 
         InitDevice = -1
         If iftype = IO_INTERFACE.TCP Then
-            ddd = MsgBox("インタフェースはTCP：" & IPAddress & "です｡接続OK?", MsgBoxStyle.OkCancel, "確認")
+            ret = MsgBox("インタフェースはTCP：" & IPAddress & "です｡接続OK?", MsgBoxStyle.OkCancel, "確認")
             ' On Cancel the function returns -1 and no DSO object is made.
-            If ddd = MsgBoxResult.Cancel Then Exit Function
+            If ret = MsgBoxResult.Cancel Then Exit Function
             DSO = New DSOCtrl(rs232c, IPAddress, 5198, 0)
         Else
-            ddd = MsgBox("インタフェースはUSB(" & IPAddress & ")です｡接続OK?", MsgBoxStyle.OkCancel, "確認")
-            If ddd = MsgBoxResult.Cancel Then Exit Function
+            ret = MsgBox("インタフェースはUSB(" & IPAddress & ")です｡接続OK?", MsgBoxStyle.OkCancel, "確認")
+            If ret = MsgBoxResult.Cancel Then Exit Function
             ' Up to three characters after "COM" are passed as the port, so "COM12" gives "12".
             ' The link runs at 38400 baud.
             DSO = New DSOCtrl(rs232c, "", Mid(IPAddress, 4, 3), 38400)

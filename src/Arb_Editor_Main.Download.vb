@@ -75,7 +75,7 @@ Partial Public Class Arb_Editor_Main
         ' was before the cut. The current wave is kept in wbuf, written into, and then copied
         ' back.
         If DispCursor1Flag = False Then
-            dwl.CoppyArray(Wavef, 0, wbuf, 0, MaxMemorySize)
+            dwl.CopyArray(Wavef, 0, wbuf, 0, MaxMemorySize)
             dwl.FileBinRead(ProgLoadPath & WAVE_BUFFER_FILE, Wavef, UBound(Wavef))
             start = Cursor1Range(0)
             For i = CopyRange1(0) To CopyRange1(1)
@@ -95,7 +95,7 @@ Partial Public Class Arb_Editor_Main
                 End If
                 start = last
             Next
-            dwl.CoppyArray(wbuf, 0, Wavef, 0, MaxMemorySize)
+            dwl.CopyArray(wbuf, 0, Wavef, 0, MaxMemorySize)
         Else
             start = Cursor1Range(0)
             For i = CopyRange1(0) To CopyRange1(1)
@@ -134,7 +134,7 @@ Partial Public Class Arb_Editor_Main
         ' Moves the samples after the right cursor down to the left cursor and zeroes the freed
         ' tail. With MaxMemorySize=2000000, st=100 and last=300, indices from 1999800 up are
         ' cleared.
-        dwl.CoppyArray(Wavef, last, Wavef, st, MaxMemorySize - last)
+        dwl.CopyArray(Wavef, last, Wavef, st, MaxMemorySize - last)
         For i = st + MaxMemorySize - last To MaxMemorySize - 1
             Wavef(i) = 0.0
         Next
@@ -509,12 +509,12 @@ errortrap:
         On Error GoTo 0
     End Sub
 
-    Public Function GetQResp42(ByVal sg43 As Ivi.Visa.Interop.IMessage, ByVal command As String) As String
+    Public Function GetQResp42(ByVal sg As Ivi.Visa.Interop.IMessage, ByVal command As String) As String
         Dim Query As String
         Query = Space(256)
-        sg43.WriteString(command & vbLf)
+        sg.WriteString(command & vbLf)
         ' Reads at most 256 characters, so longer replies are cut.
-        Query = sg43.ReadString(256)
+        Query = sg.ReadString(256)
         GetQResp42 = GPTrim(Query)
     End Function
 

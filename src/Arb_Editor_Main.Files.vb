@@ -2,7 +2,7 @@ Option Explicit On
 Partial Public Class Arb_Editor_Main
     Inherits System.Windows.Forms.Form
 
-    Private d As Boolean
+    Private disposed As Boolean
 
     ''' <summary>
     ''' Reads the file written by SaveResumeParam line by line in the same fixed order. Item 0 of

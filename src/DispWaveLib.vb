@@ -924,11 +924,11 @@ L0:
 
                 ny = range1
                 For ix = 0 To cycles - 2
-                    CoppyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(If(ix = cycles - 2, range2 - ny - dwn + 1, Math.Min(dwn, range2 - ny - dwn + 1))))
+                    CopyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(If(ix = cycles - 2, range2 - ny - dwn + 1, Math.Min(dwn, range2 - ny - dwn + 1))))
                     ny = CInt(ny + dwn)
                 Next ix
 
-                Pulus_Phase_Offset(wavef, offset, phase / cycles, range1, range2)
+                Plus_Phase_Offset(wavef, offset, phase / cycles, range1, range2)
 
             Case "RAMP"
 
@@ -936,11 +936,11 @@ L0:
 
                 ny = range1
                 For ix = 0 To cycles - 2
-                    CoppyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(If(ix = cycles - 2, range2 - ny - dwn + 1, Math.Min(dwn, range2 - ny - dwn + 1))))
+                    CopyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(If(ix = cycles - 2, range2 - ny - dwn + 1, Math.Min(dwn, range2 - ny - dwn + 1))))
                     ny = CInt(ny + dwn)
                 Next ix
 
-                Pulus_Phase_Offset(wavef, offset, phase / cycles, range1, range2)
+                Plus_Phase_Offset(wavef, offset, phase / cycles, range1, range2)
 
             Case "NOISE"
                 ' A new Random with the default clock-based seed is made on each call.
@@ -957,11 +957,11 @@ L0:
 
                 ny = range1
                 For ix = 0 To cycles - 2
-                    CoppyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(If(ix = cycles - 2, range2 - ny - dwn + 1, Math.Min(dwn, range2 - ny - dwn + 1))))
+                    CopyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(If(ix = cycles - 2, range2 - ny - dwn + 1, Math.Min(dwn, range2 - ny - dwn + 1))))
                     ny = CInt(ny + dwn)
                 Next ix
 
-                Pulus_Phase_Offset(wavef, offset, phase / cycles, range1, range2)
+                Plus_Phase_Offset(wavef, offset, phase / cycles, range1, range2)
             Case "DC"
                 For ix = range1 To range2
                     wavef(ix) = offset
@@ -971,21 +971,21 @@ L0:
 
                 ny = range1
                 For ix = 0 To cycles - 2
-                    CoppyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(If(ix = cycles - 2, range2 - ny - dwn + 1, Math.Min(dwn, range2 - ny - dwn + 1))))
+                    CopyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(If(ix = cycles - 2, range2 - ny - dwn + 1, Math.Min(dwn, range2 - ny - dwn + 1))))
                     ny = CInt(ny + dwn)
                 Next ix
 
-                Pulus_Phase_Offset(wavef, offset, phase / cycles, range1, range2)
+                Plus_Phase_Offset(wavef, offset, phase / cycles, range1, range2)
             Case "EXPFALL"
                 Get_ExpFall(wavef, ample, 0.0, 0.0, range1, CInt(range1 + dwn - 1))
 
                 ny = range1
                 For ix = 0 To cycles - 2
-                    CoppyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(If(ix = cycles - 2, range2 - ny - dwn + 1, Math.Min(dwn, range2 - ny - dwn + 1))))
+                    CopyArray(wavef, ny, wavef, CInt(ny + dwn), CInt(If(ix = cycles - 2, range2 - ny - dwn + 1, Math.Min(dwn, range2 - ny - dwn + 1))))
                     ny = CInt(ny + dwn)
                 Next ix
 
-                Pulus_Phase_Offset(wavef, offset, phase / cycles, range1, range2)
+                Plus_Phase_Offset(wavef, offset, phase / cycles, range1, range2)
             Case "GAUSSIAN"
 
         End Select
@@ -1048,10 +1048,10 @@ L0:
         For ix = stp To endp
             wave(ix) = Math.Exp(-(ix - stp) / len) * ample
         Next ix
-        Pulus_Phase_Offset(wave, offset, phase, stp, endp)
+        Plus_Phase_Offset(wave, offset, phase, stp, endp)
     End Sub
 
-    Public Sub Pulus_Phase_Offset(ByVal wave() As Single, ByVal offset As Double, ByVal phase As Double, ByVal stp As Integer, ByVal endp As Integer)
+    Public Sub Plus_Phase_Offset(ByVal wave() As Single, ByVal offset As Double, ByVal phase As Double, ByVal stp As Integer, ByVal endp As Integer)
 
         Dim ix As Integer
         Dim nx As Integer
@@ -1060,7 +1060,7 @@ L0:
 
         ReDim wavew(endp)
         ' Works from a copy so the shifted reads never see values already overwritten.
-        CoppyArray(wave, stp, wavew, stp, endp - stp + 1)
+        CopyArray(wave, stp, wavew, stp, endp - stp + 1)
         ' Shift in samples. 90 degrees over 1000 samples is 250, so sample ix takes the old value
         ' at ix+250.
         ip = CInt((phase * (endp - stp + 1)) / 360)
@@ -1085,13 +1085,13 @@ L0:
         For ix = stp To endp
             wave(ix) = ample - Math.Exp(-(ix - stp) / len) * ample
         Next ix
-        Pulus_Phase_Offset(wave, offset, phase, stp, endp)
+        Plus_Phase_Offset(wave, offset, phase, stp, endp)
 
     End Sub
 
     ''' <summary>
     ''' offset and phase are not applied here. GenerateWave applies them afterwards through
-    ''' Pulus_Phase_Offset.
+    ''' Plus_Phase_Offset.
     ''' </summary>
     Public Sub Get_Pulse(ByVal wave() As Single, ByVal ample As Double, ByVal offset As Double, ByVal phase As Double, ByVal duty As Double, ByVal stp As Integer, ByVal endp As Integer)
 
@@ -1112,7 +1112,7 @@ L0:
         Next ix
 
     End Sub
-    Public Sub Get_Ramp(ByVal wave() As Single, ByVal ample As Double, ByVal offset As Double, ByVal phase As Double, ByVal symetry As Double, ByVal stp As Integer, ByVal endp As Integer)
+    Public Sub Get_Ramp(ByVal wave() As Single, ByVal ample As Double, ByVal offset As Double, ByVal phase As Double, ByVal symmetry As Double, ByVal stp As Integer, ByVal endp As Integer)
 
         Dim rm1 As Double
         Dim ret As Integer
@@ -1127,7 +1127,7 @@ L0:
             ' Triangle in three straight pieces: from 0 up to +ample, down to -ample, then back to
             ' 0. rm1 = sym*N/200, so sym 50 on 1000 samples gives 250: rise to 250, fall to 750,
             ' rise to the end. Neighbouring pieces share their end sample.
-            rm1 = Math.Round((symetry * (endp - stp + 1) / 200))
+            rm1 = Math.Round((symmetry * (endp - stp + 1) / 200))
             ret = Get_Line(stp, 0.0, CInt(stp + rm1), ample, wave, stp)
             ' sym 0 makes rm1 zero, so the first piece has no length and sets only its end
             ' sample.
@@ -1142,13 +1142,13 @@ L0:
             If ret < 0 Then
                 Exit Sub
             End If
-            Pulus_Phase_Offset(wave, offset, phase, stp, endp)
+            Plus_Phase_Offset(wave, offset, phase, stp, endp)
         End If
 
     End Sub
 
     '********************************************
-    Public Sub CoppyArray(ByVal src() As Single, ByVal S_stp As Integer, ByVal dest() As Single, ByVal d_stp As Integer, ByVal dl As Integer)
+    Public Sub CopyArray(ByVal src() As Single, ByVal S_stp As Integer, ByVal dest() As Single, ByVal d_stp As Integer, ByVal dl As Integer)
 
 
         Dim ip As Integer

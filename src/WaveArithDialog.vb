@@ -67,7 +67,7 @@ Public Class WaveArithDialog
         With Arb_Editor_Main
             ' maxmemorysize points are copied regardless of the range, so the main buffer takes
             ' the whole result array.
-            dwl.CoppyArray(Wavef3, 0, .Wavef, 0, maxmemorysize)
+            dwl.CopyArray(Wavef3, 0, .Wavef, 0, maxmemorysize)
             .Disp_Edit_Wave(pscale, CInt(WFRange1UD.Value), CInt(WFRange2UD.Value))
             .DispWaveSource = "INT"
             .DLPoints.Text = CStr(WFRange2UD.Value + 1)
@@ -468,7 +468,7 @@ ErrorHandler: ' Error-handling routine.
             Else
                 dispdl = range2 + 1
             End If
-            dwl.CoppyArray(Arb_Editor_Main.Wavef, 0, Wavef, 0, maxmemorysize)
+            dwl.CopyArray(Arb_Editor_Main.Wavef, 0, Wavef, 0, maxmemorysize)
             '-----  Display grid and wave on DispWavePic
             .SetPlotScale(pscale)
             .DispGridforArbEdit(Arb_Editor_Main.pengrid, Color.Navy, DispWavePic, dwl, 10, 10, True)

@@ -49,7 +49,7 @@ Public Class WaveSelDialog
     ''' Set by New and Redisplay; OK and Insert refuse while it is False.
     ''' </summary>
     Private Wave_Enable As Boolean
-    Private recalldaialogopenflag As Boolean = False
+    Private recalldialogopenflag As Boolean = False
 
     '************************************************************
     '**       波形選択フォームのLoadイベント            **
@@ -81,7 +81,7 @@ Public Class WaveSelDialog
         ' No wave counts as selected until New or Redisplay runs.
         Wave_Enable = False
         ' Arms the flag so the first Recall click opens its dialog.
-        recalldaialogopenflag = True
+        recalldialogopenflag = True
     End Sub
     Private Sub WaveSelDialog_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
@@ -194,7 +194,7 @@ Public Class WaveSelDialog
             End If
         End With
         ' The generated wave is also copied into WaveArithDialog.Wavef.
-        dwl.CoppyArray(Wavef, 0, WaveArithDialog.Wavef, 0, maxmemorysize)
+        dwl.CopyArray(Wavef, 0, WaveArithDialog.Wavef, 0, maxmemorysize)
         With dwl
             Wave_Enable = True
         End With
@@ -257,7 +257,7 @@ Public Class WaveSelDialog
         With Arb_Editor_Main
             ' The main form's buffer is reallocated and zeroed before the copy.
             ReDim .Wavef(maxmemorysize)
-            dwl.CoppyArray(Wavef, 0, .Wavef, 0, maxmemorysize)
+            dwl.CopyArray(Wavef, 0, .Wavef, 0, maxmemorysize)
             dwl.SetPlotScale(Pscale)
 
             .Disp_Edit_Wave(Pscale, WFRange1UD.Value, WFRange2UD.Value)
@@ -902,7 +902,7 @@ Err:
             End If
 
             '           ここで表示している波形と、そのPscaleをコピーする。
-            dwl.CoppyArray(Arb_Editor_Main.Wavef, 0, Wavef, 0, maxmemorysize)
+            dwl.CopyArray(Arb_Editor_Main.Wavef, 0, Wavef, 0, maxmemorysize)
             ' A copy of the main form's scale array, so Insert leaves the main form's scale alone.
             Pscale = Arb_Editor_Main.pscale.Clone()
             dwl.SetPlotScale(Pscale)
@@ -1143,7 +1143,7 @@ ER:
         If SaveFileDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             SavePSData(SaveFileDialog.FileName, DataGridView1)
         End If
-        recalldaialogopenflag = False
+        recalldialogopenflag = False
 
     End Sub
     '　指定の点列データファイル名で書き込む
@@ -1173,14 +1173,14 @@ ER:
     End Sub
 
     ''' <summary>
-    ''' SaveData.Click is wired here as well. SaveData_Click clears recalldaialogopenflag after its
+    ''' SaveData.Click is wired here as well. SaveData_Click clears recalldialogopenflag after its
     ''' own dialog, so this handler then only re-arms the flag and returns without opening a file.
     ''' This relies on SaveData_Click running first.
     ''' </summary>
     Private Sub RecallData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RecallData.Click, SaveData.Click
 
-        If recalldaialogopenflag = False Then
-            recalldaialogopenflag = True
+        If recalldialogopenflag = False Then
+            recalldialogopenflag = True
             Exit Sub
         End If
         OpenFileDialog.FileName = "*.csv"
