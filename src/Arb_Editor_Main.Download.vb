@@ -18,11 +18,11 @@ Partial Public Class Arb_Editor_Main
             InterpoEnableCheck.Checked = False
             ' Cursors start at 7/16 and 9/16 of the displayed points; for 8192 points they are
             ' 3584 and 4608.
-            i = (point - 0) * 7 / 16
+            i = point * 7 / 16
             dwl.PlotCursor(penCursor(0), 1, i)
             CurrentCursorP(0) = i
 
-            i = (point - 0) * 9 / 16
+            i = point * 9 / 16
             dwl.PlotCursor(penCursor(0), 2, i)
             CurrentCursorP(1) = i
             CursorNO = -1
@@ -511,7 +511,6 @@ errortrap:
 
     Public Function GetQResp42(ByVal sg As Ivi.Visa.Interop.IMessage, ByVal command As String) As String
         Dim Query As String
-        Query = Space(256)
         sg.WriteString(command & vbLf)
         ' Reads at most 256 characters, so longer replies are cut.
         Query = sg.ReadString(256)
@@ -519,9 +518,9 @@ errortrap:
     End Function
 
     Public Function GPTrim(ByRef rbuf As String) As String
-        Dim i As Object
-        Dim rp As Object = Len(rbuf)
-        Dim Buf As Object
+        Dim i As Integer
+        Dim rp As Integer = Len(rbuf)
+        Dim Buf As Integer
         Dim Work As String = ""
         Dim rchar As String
 
@@ -550,7 +549,7 @@ errortrap:
             ' first.
             pi = 3.14159
             For i = 0 To np - 1
-                wavef(i) = Math.Sin(2 * pi * i / Val(np))
+                wavef(i) = Math.Sin(2 * pi * i / np)
             Next
         ElseIf WaveType = "TRI" Then
             For i = 0 To np - 1

@@ -228,8 +228,8 @@ Myerror:
             pscale(0).x = 0
             pscale(1).x = totaldatalen
             ' The plot range is 20% wider than the peak: an amplitude of 2 gives -1.2 to 1.2.
-            pscale(0).y = -am / 2 * 1.2 + 0
-            pscale(1).y = am / 2 * 1.2 + 0
+            pscale(0).y = -am / 2 * 1.2
+            pscale(1).y = am / 2 * 1.2
             .SetPlotScale(pscale)
             '波形を表示する
             Disp_Edit_Wave(pscale, 0, totaldatalen)

@@ -291,7 +291,7 @@ Public Class DSOCtrl
                         ' holds the unsigned 0..255 form.
                         If i > 127 Then i -= 256
                         waveI(a1) = CShort(i + 128)
-                        wave(a1) = CSng(CDbl(i / 32.0F * vdiv(ch) * asize - voffset(ch)))
+                        wave(a1) = CSng(i / 32.0F * vdiv(ch) * asize - voffset(ch))
                     Next
                 Else
                     For a1 = 0 To wl1 - 1
@@ -300,7 +300,7 @@ Public Class DSOCtrl
                         ' When inverted, the raw copy is mirrored within 0..255 and the volts are
                         ' negated.
                         waveI(a1) = CShort(255 - (i + 128))
-                        wave(a1) = CSng(CDbl(-CSng(i) / 32.0F * vdiv(ch) * asize - voffset(ch)))
+                        wave(a1) = CSng(-CSng(i) / 32.0F * vdiv(ch) * asize - voffset(ch))
                     Next
                 End If
             ElseIf (wsf = 1) Then 'WORD Data HI/LO
@@ -311,20 +311,19 @@ Public Class DSOCtrl
                         ' make one division, so 0x2000 scales to exactly vdiv.
                         a = a * 256.0 + waveb(a1 * 2 + 1)
                         If a > 32767 Then a -= 65536
-                        wave(a1) = CSng(CDbl(CSng(a) / 8192.0F * vdiv(ch) * asize - voffset(ch)))
+                        wave(a1) = CSng(CSng(a) / 8192.0F * vdiv(ch) * asize - voffset(ch))
                     Next
                 Else
                     For a1 = 0 To wl1 - 1
                         a = waveb(a1 * 2)
                         a = a * 256.0 + waveb(a1 * 2 + 1)
                         If a > 32767 Then a -= 65536
-                        wave(a1) = CSng(CDbl(-CSng(a) / 8192.0F * vdiv(ch) * asize - voffset(ch)))
+                        wave(a1) = CSng(-CSng(a) / 8192.0F * vdiv(ch) * asize - voffset(ch))
                     Next
                 End If
             End If 'end format
         End If
-        GetScaledWaveform = wl1
-        Return GetScaledWaveform
+        Return wl1
     End Function
     Private Function GetVBinWave(ByVal wave() As Byte, ByVal wl As Integer) As Integer
         ' Read Binary Data Block

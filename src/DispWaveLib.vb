@@ -198,7 +198,6 @@ L0:
             For ix = stp To endp Step byp
                 dp(ip).X = CInt((ts(ix) - PlotScale(0).x) * rwd + PlotRange(0).X)
                 dp(ip).Y = CInt(GetInDivP(wave(ix)))
-                dp(ip) = New Point(dp(ip).X, dp(ip).Y)
                 ip += 1
             Next ix
             ReDim Preserve dp(ip - 1)

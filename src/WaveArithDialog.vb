@@ -35,12 +35,10 @@ Public Class WaveArithDialog
 
     ' フォームロード
     Private Sub WaveArithDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim f1 As Arb_Editor_Main = Arb_Editor_Main
         ' maxmemorysize is taken once at load and used as the copy length in both directions.
-        maxmemorysize = f1.MaxMemorySize
+        maxmemorysize = Arb_Editor_Main.MaxMemorySize
         'レジュームファイルの復帰
-        LoadResumeParam(f1.ProgLoadPath + "\WaveArith_resume.txt")
-        f1 = Nothing
+        LoadResumeParam(Arb_Editor_Main.ProgLoadPath + "\WaveArith_resume.txt")
         Wave_Enable = False
     End Sub
 
@@ -436,10 +434,8 @@ ErrorHandler: ' Error-handling routine.
 
     Private Sub WaveArithDialog_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         '---  Save parameters
-        Dim f1 As Arb_Editor_Main = Arb_Editor_Main
         ' Settings are saved on every close, including Cancel.
-        SaveResumeParam(f1.ProgLoadPath + "\WaveArith_resume.txt")
-        f1 = Nothing
+        SaveResumeParam(Arb_Editor_Main.ProgLoadPath + "\WaveArith_resume.txt")
     End Sub
 
     Private Sub Redisplay_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Redisplay.Click

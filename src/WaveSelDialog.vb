@@ -195,9 +195,7 @@ Public Class WaveSelDialog
         End With
         ' The generated wave is also copied into WaveArithDialog.Wavef.
         dwl.CopyArray(Wavef, 0, WaveArithDialog.Wavef, 0, maxmemorysize)
-        With dwl
-            Wave_Enable = True
-        End With
+        Wave_Enable = True
 
     End Sub
 
