@@ -25,7 +25,9 @@ Public Class App
         ui.Start()
         WaitFor(Function()
                     Main = Application.OpenForms.OfType(Of Arb_Editor_Main)().FirstOrDefault()
-                    Return Main IsNot Nothing AndAlso Main.ToolStripStatusLabel1.Text.StartsWith("波形選択/")
+                    ' Mono can run Load before the window's handle is made, and until the handle is made
+                    ' Invoke runs a step on the calling thread, where the forms' default instances are others.
+                    Return Main IsNot Nothing AndAlso Main.ToolStripStatusLabel1.Text.StartsWith("波形選択/") AndAlso Main.InvokeRequired
                 End Function, "the main window did not open")
         Main.Invoke(Sub() Application.DoEvents())
     End Sub
